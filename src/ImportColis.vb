@@ -201,7 +201,7 @@ Public Class ImportColis
             Next
 
             'Creer le bon 
-            Using dbLinq = New dcCaisseDataContext(gDBConfigMgr.cxString)
+            Using dbLinq = New dcObberexDataContext(gDBConfigMgr.cxString)
                 ' The voucher is submitted first so that bl.id exists for the stock update, the
                 ' stats and the log.
                 dbLinq.LivraisonRetours.InsertOnSubmit(bl)
@@ -297,7 +297,7 @@ Public Class ImportColis
             Next
 
             'Creer le bon 
-            Using dbLinq = New dcCaisseDataContext(gDBConfigMgr.cxString)
+            Using dbLinq = New dcObberexDataContext(gDBConfigMgr.cxString)
                 dbLinq.LivraisonRetours.InsertOnSubmit(bl)
                 dbLinq.SubmitChanges()
             End Using

@@ -310,7 +310,7 @@ ImportRouleauxContinue:
                 totQttBE += y.qtt
                 totPVBE += y.pv
             Next
-            Using dc As New dcCaisseDataContext(gDBConfigMgr.cxString)
+            Using dc As New dcObberexDataContext(gDBConfigMgr.cxString)
                 dc.LivraisonRetours.InsertOnSubmit(bonE)
                 ' The voucher must be submitted so bonE.id exists for the stock update and
                 ' statistics below.
@@ -369,7 +369,7 @@ ImportRouleauxContinue:
                 totQttBS += y.qtt
                 totPAS += y.pa * y.qtt
             Next
-            Using dc As New dcCaisseDataContext(gDBConfigMgr.cxString)
+            Using dc As New dcObberexDataContext(gDBConfigMgr.cxString)
                 dc.LivraisonRetours.InsertOnSubmit(bonS)
                 dc.SubmitChanges()
             End Using

@@ -42,7 +42,7 @@ Public Class frmBonMairie
             Exit Sub
         End If
         ' Ajoute le bon dans la base
-        Using dc As New dcCaisseDataContext(Syvoza.slConnect.defs.gDBConfigMgr.cxString)
+        Using dc As New dcObberexDataContext(Syvoza.slConnect.defs.gDBConfigMgr.cxString)
             ' The credit row uses the voucher number as its client. The obs text repeats every
             ' field, with a blank line between the town-hall block and the client block.
             Dim avac As New EextObberex.AvAc With {

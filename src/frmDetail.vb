@@ -1,12 +1,12 @@
-Imports Solsys.slConnect.defs
-Imports Solsys.slBase
-Imports Solsys.slBase.defs
+Imports Syvoza.slConnect.defs
+Imports Syvoza.slBase
+Imports Syvoza.slBase.defs
 
-Imports Solsys.slTools.cTools
-Imports Solsys.slCommun
-Imports Solsys.slCommun.defs
+Imports Syvoza.slTools.cTools
+Imports Syvoza.slCommun
+Imports Syvoza.slCommun.defs
 
-Imports Solsys.slConnect
+Imports Syvoza.slConnect
 
 ''' <summary>
 ''' Shared entry points of the module: menu entries plus the subs behind the barcode, roll and

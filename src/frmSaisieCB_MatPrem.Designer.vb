@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmSaisieCB_MatPrem
-    Inherits Solsys.slBons.frmSaisieCB
+    Inherits Syvoza.slBons.frmSaisieCB
 
     ' Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -1,17 +1,17 @@
-Imports Solsys
-Imports Solsys.slBase
-Imports Solsys.slBase.defs
+Imports Syvoza
+Imports Syvoza.slBase
+Imports Syvoza.slBase.defs
 
-Imports Solsys.slConnect.defs
-Imports Solsys.slTools.cTools
-Imports Solsys.slConnect
+Imports Syvoza.slConnect.defs
+Imports Syvoza.slTools.cTools
+Imports Syvoza.slConnect
 
-Imports Solsys.slCommun.defs
+Imports Syvoza.slCommun.defs
 
-Imports Solsys.slCommun
+Imports Syvoza.slCommun
 
 Imports System.Windows.Forms
-Imports Solsys.slTools
+Imports Syvoza.slTools
 ''' <summary>
 ''' Barcode stock-creation form whose final save also writes a matching raw-material stock-exit
 ''' note.
@@ -38,6 +38,30 @@ Public Class frmSaisieCB_MatPrem
     End Function
 
     Protected Overrides Sub SaveBonDefinitif()
+        ' choix de la matière première : les modèles de la saisie et leur quantité
+        Dim modDict As New Dictionary(Of Integer, DeliveryNoteLines.LigneModele)
+        Using cc As New dcObberexDataContext(slConnect.defs.gDBConfigMgr.cxString)
+            For Each ligne In Me.Lignes
+                Dim md = (From a In cc.Articles Where a.id = ligne.idArt Select a.Model).First
+                If Not modDict.ContainsKey(md.id) Then
+                    modDict(md.id) = New DeliveryNoteLines.LigneModele With {.nom = md.nom, .qttMatiereU = md.qttMat}
+                End If
+                modDict(md.id).qtt += ligne.qtt
+            Next
+        End Using
+        Using frm As New frmSortieMatierePremiere
+            Select Case frm.ShowDialog(modDict)
+                Case DialogResult.OK
+                    mpData = frm.MatPremData
+                Case DialogResult.Ignore
+                    mpData = Nothing
+                Case Else
+                    ' Revenir à la création de stock : rien n'est sauvegardé, la saisie reste ouverte.
+                    Me.DialogResult = DialogResult.None
+                    Return
+            End Select
+        End Using
+
         ' The base note is saved first, before the transaction below is started.
         MyBase.SaveBonDefinitif()
 
@@ -71,7 +95,7 @@ Public Class frmSaisieCB_MatPrem
 
                 ' Submitted before the stock and statistics steps because they take LR.id, the key
                 ' filled in by the insert.
-                Using cc As New dcCaisseDataContext(slConnect.defs.gDBConfigMgr.cxString)
+                Using cc As New dcObberexDataContext(slConnect.defs.gDBConfigMgr.cxString)
                     cc.LivraisonRetours.InsertOnSubmit(LR)
                     cc.SubmitChanges()
                 End Using
@@ -107,7 +131,7 @@ Public Class frmSaisieCB_MatPrem
                 ' Rolls back the steps since StartTransaction and rethrows with the original error
                 ' as inner exception.
                 gTxMgr.RollbackTransaction()
-                Throw New cTools.SolsysException("Erreur du sauvegarde du bon de sortie de stock de matières premières", ex)
+                Throw New cTools.SyvozaException("Erreur du sauvegarde du bon de sortie de stock de matières premières", ex)
             End Try
 
         End If

@@ -43,7 +43,7 @@ Friend Class frmSortieMatierePremiere
         AutoSearch = True
         lblColor.Text = ""
 
-        Using db As New dcCaisseDataContext(Syvoza.slConnect.defs.gDBConfigMgr.cxString)
+        Using db As New dcObberexDataContext(Syvoza.slConnect.defs.gDBConfigMgr.cxString)
             '' Il en faut 1 et 1 seul donc "First" ne devrait pas poser de problèmes....
             Dim idCrit = (From c In db.Criteres Where c.nom = "MATIERE PREMIERE" Select c.id).First
 
@@ -93,7 +93,7 @@ Friend Class frmSortieMatierePremiere
         Dim idMod = CInt(cbModelesMatierePremiere.SelectedValue)
         Dim idcoul As Integer = -1
 
-        Using db As New dcCaisseDataContext(Syvoza.slConnect.defs.gDBConfigMgr.cxString)
+        Using db As New dcObberexDataContext(Syvoza.slConnect.defs.gDBConfigMgr.cxString)
 
             Dim ltnCoul = (From c In db.CouleursModeles Where c.idMod = idMod _
                                   Select New ListItem(c.couleur, c.idCoul)).ToList()

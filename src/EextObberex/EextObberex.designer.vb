@@ -9,6 +9,150 @@ Imports System.Data.Linq.Mapping
 Imports System.Linq.Expressions
 
 
+<Global.System.Data.Linq.Mapping.DatabaseAttribute(Name:="Obberex")>  _
+Partial Public Class dcObberexDataContext
+	Inherits System.Data.Linq.DataContext
+	
+	Private Shared mappingSource As System.Data.Linq.Mapping.MappingSource = New AttributeMappingSource()
+	
+	Public Sub New(ByVal connection As String)
+		MyBase.New(connection, mappingSource)
+	End Sub
+	
+	Public Sub New(ByVal connection As System.Data.IDbConnection)
+		MyBase.New(connection, mappingSource)
+	End Sub
+	
+	Public ReadOnly Property Models() As System.Data.Linq.Table(Of EextObberex.Model)
+		Get
+			Return Me.GetTable(Of EextObberex.Model)
+		End Get
+	End Property
+	
+	Public ReadOnly Property Articles() As System.Data.Linq.Table(Of EextObberex.Article)
+		Get
+			Return Me.GetTable(Of EextObberex.Article)
+		End Get
+	End Property
+	
+	Public ReadOnly Property Mod_Crits() As System.Data.Linq.Table(Of EextObberex.Mod_Crit)
+		Get
+			Return Me.GetTable(Of EextObberex.Mod_Crit)
+		End Get
+	End Property
+	
+	Public ReadOnly Property Criteres() As System.Data.Linq.Table(Of EextObberex.Critere)
+		Get
+			Return Me.GetTable(Of EextObberex.Critere)
+		End Get
+	End Property
+	
+	Public ReadOnly Property Categories() As System.Data.Linq.Table(Of EextObberex.Categorie)
+		Get
+			Return Me.GetTable(Of EextObberex.Categorie)
+		End Get
+	End Property
+	
+	Public ReadOnly Property SousCategories() As System.Data.Linq.Table(Of EextObberex.SousCategorie)
+		Get
+			Return Me.GetTable(Of EextObberex.SousCategorie)
+		End Get
+	End Property
+	
+	Public ReadOnly Property couleurs() As System.Data.Linq.Table(Of EextObberex.couleur)
+		Get
+			Return Me.GetTable(Of EextObberex.couleur)
+		End Get
+	End Property
+	
+	Public ReadOnly Property Cat_Gris() As System.Data.Linq.Table(Of EextObberex.Cat_Gri)
+		Get
+			Return Me.GetTable(Of EextObberex.Cat_Gri)
+		End Get
+	End Property
+	
+	Public ReadOnly Property Gri_Tails() As System.Data.Linq.Table(Of EextObberex.Gri_Tail)
+		Get
+			Return Me.GetTable(Of EextObberex.Gri_Tail)
+		End Get
+	End Property
+	
+	Public ReadOnly Property Cat_Gams() As System.Data.Linq.Table(Of EextObberex.Cat_Gam)
+		Get
+			Return Me.GetTable(Of EextObberex.Cat_Gam)
+		End Get
+	End Property
+	
+	Public ReadOnly Property CouleursModeles() As System.Data.Linq.Table(Of EextObberex.CouleursModele)
+		Get
+			Return Me.GetTable(Of EextObberex.CouleursModele)
+		End Get
+	End Property
+	
+	Public ReadOnly Property StockMags() As System.Data.Linq.Table(Of EextObberex.StockMag)
+		Get
+			Return Me.GetTable(Of EextObberex.StockMag)
+		End Get
+	End Property
+	
+	Public ReadOnly Property LivraisonRetours() As System.Data.Linq.Table(Of EextObberex.LivraisonRetour)
+		Get
+			Return Me.GetTable(Of EextObberex.LivraisonRetour)
+		End Get
+	End Property
+	
+	Public ReadOnly Property Colis() As System.Data.Linq.Table(Of EextObberex.Coli)
+		Get
+			Return Me.GetTable(Of EextObberex.Coli)
+		End Get
+	End Property
+	
+	Public ReadOnly Property LigneLivrColis() As System.Data.Linq.Table(Of EextObberex.LigneLivrColi)
+		Get
+			Return Me.GetTable(Of EextObberex.LigneLivrColi)
+		End Get
+	End Property
+	
+	Public ReadOnly Property AvAc() As System.Data.Linq.Table(Of EextObberex.AvAc)
+		Get
+			Return Me.GetTable(Of EextObberex.AvAc)
+		End Get
+	End Property
+	
+	Public ReadOnly Property OBBEREX_BonMairies() As System.Data.Linq.Table(Of EextObberex.OBBEREX_BonMairie)
+		Get
+			Return Me.GetTable(Of EextObberex.OBBEREX_BonMairie)
+		End Get
+	End Property
+	
+	<Global.System.Data.Linq.Mapping.FunctionAttribute(Name:="dbo.CreateArticleBidon")>  _
+	Public Function CreateArticleBidon(<Global.System.Data.Linq.Mapping.ParameterAttribute(DbType:="BigInt")> ByRef newId As System.Nullable(Of Long)) As Integer
+		Dim result As IExecuteResult = Me.ExecuteMethodCall(Me, CType(System.Reflection.MethodInfo.GetCurrentMethod,System.Reflection.MethodInfo), newId)
+		newId = CType(result.GetParameterValue(0),System.Nullable(Of Long))
+		Return CType(result.ReturnValue,Integer)
+	End Function
+	
+	<Global.System.Data.Linq.Mapping.FunctionAttribute(Name:="dbo.AddCoul")>  _
+	Public Function AddCoul(<Global.System.Data.Linq.Mapping.ParameterAttribute(DbType:="Int")> ByVal idGam As System.Nullable(Of Integer), <Global.System.Data.Linq.Mapping.ParameterAttribute(DbType:="VarChar(50)")> ByVal nom As String, <Global.System.Data.Linq.Mapping.ParameterAttribute(DbType:="Int")> ByRef newId As System.Nullable(Of Integer)) As Integer
+		Dim result As IExecuteResult = Me.ExecuteMethodCall(Me, CType(System.Reflection.MethodInfo.GetCurrentMethod,System.Reflection.MethodInfo), idGam, nom, newId)
+		newId = CType(result.GetParameterValue(2),System.Nullable(Of Integer))
+		Return CType(result.ReturnValue,Integer)
+	End Function
+	
+	<Global.System.Data.Linq.Mapping.FunctionAttribute(Name:="dbo.AddArticle")>  _
+	Public Function AddArticle(<Global.System.Data.Linq.Mapping.ParameterAttribute(DbType:="BigInt")> ByVal idArtFourn As System.Nullable(Of Long), <Global.System.Data.Linq.Mapping.ParameterAttribute(DbType:="Int")> ByVal idMod As System.Nullable(Of Integer), <Global.System.Data.Linq.Mapping.ParameterAttribute(DbType:="Int")> ByVal idCoul As System.Nullable(Of Integer), <Global.System.Data.Linq.Mapping.ParameterAttribute(DbType:="Int")> ByVal idTail As System.Nullable(Of Integer), <Global.System.Data.Linq.Mapping.ParameterAttribute(DbType:="VarChar(13)")> ByVal codeB_EAN As String, <Global.System.Data.Linq.Mapping.ParameterAttribute(DbType:="Decimal(19,2)")> ByVal prixAchat As System.Nullable(Of Decimal), <Global.System.Data.Linq.Mapping.ParameterAttribute(DbType:="Decimal(19,2)")> ByVal prixVente As System.Nullable(Of Decimal), <Global.System.Data.Linq.Mapping.ParameterAttribute(DbType:="Decimal(19,2)")> ByVal prixVenteMag As System.Nullable(Of Decimal), <Global.System.Data.Linq.Mapping.ParameterAttribute(DbType:="VarChar(50)")> ByVal etat As String, <Global.System.Data.Linq.Mapping.ParameterAttribute(DbType:="Int")> ByVal idMag As System.Nullable(Of Integer), <Global.System.Data.Linq.Mapping.ParameterAttribute(DbType:="BigInt")> ByRef newId As System.Nullable(Of Long)) As Integer
+		Dim result As IExecuteResult = Me.ExecuteMethodCall(Me, CType(System.Reflection.MethodInfo.GetCurrentMethod,System.Reflection.MethodInfo), idArtFourn, idMod, idCoul, idTail, codeB_EAN, prixAchat, prixVente, prixVenteMag, etat, idMag, newId)
+		newId = CType(result.GetParameterValue(10),System.Nullable(Of Long))
+		Return CType(result.ReturnValue,Integer)
+	End Function
+	
+	<Global.System.Data.Linq.Mapping.FunctionAttribute(Name:="dbo.UpdateEAN")>  _
+	Public Function UpdateEAN(<Global.System.Data.Linq.Mapping.ParameterAttribute(DbType:="BigInt")> ByVal idArt As System.Nullable(Of Long), <Global.System.Data.Linq.Mapping.ParameterAttribute(DbType:="VarChar(13)")> ByVal ean As String) As Integer
+		Dim result As IExecuteResult = Me.ExecuteMethodCall(Me, CType(System.Reflection.MethodInfo.GetCurrentMethod,System.Reflection.MethodInfo), idArt, ean)
+		Return CType(result.ReturnValue,Integer)
+	End Function
+End Class
+
 Namespace EextObberex
 	
 	<Table(Name:="dbo.Model")>  _
@@ -737,6 +881,1956 @@ Namespace EextObberex
 						Me._idAvoir2 = Nothing
 					End If
 					Me.SendPropertyChanged("AvAc1")
+				End If
+			End Set
+		End Property
+		
+		Public Event PropertyChanging As PropertyChangingEventHandler Implements INotifyPropertyChanging.PropertyChanging
+		
+		Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+		
+		Protected Overridable Sub SendPropertyChanging()
+			If ((Me.PropertyChangingEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
+			End If
+		End Sub
+		
+		Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
+			If ((Me.PropertyChangedEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
+			End If
+		End Sub
+	End Class
+	
+	<Table(Name:="dbo.Article")>  _
+	Public Class Article
+		Implements INotifyPropertyChanging, INotifyPropertyChanged
+		
+		Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
+		
+		Private _id As Long
+		
+		Private _idMod As Integer
+		
+		Private _idCoul As Integer
+		
+		Private _idTail As Integer
+		
+		Private _dernierPA As Decimal
+		
+		Private _Model As EntityRef(Of Model)
+		
+		Public Sub New()
+			MyBase.New
+			Me._Model = CType(Nothing,EntityRef(Of Model))
+		End Sub
+		
+		<Column(Storage:="_id", AutoSync:=AutoSync.OnInsert, DbType:="BigInt NOT NULL IDENTITY", IsPrimaryKey:=true, IsDbGenerated:=true)>  _
+		Public Property id() As Long
+			Get
+				Return Me._id
+			End Get
+			Set
+				If ((Me._id = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._id = value
+					Me.SendPropertyChanged("id")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idMod", DbType:="Int NOT NULL")>  _
+		Public Property idMod() As Integer
+			Get
+				Return Me._idMod
+			End Get
+			Set
+				If ((Me._idMod = value)  _
+							= false) Then
+					If (Me._Model.HasLoadedOrAssignedValue = true) Then
+						Throw New ForeignKeyReferenceAlreadyHasValueException
+					End If
+					Me.SendPropertyChanging
+					Me._idMod = value
+					Me.SendPropertyChanged("idMod")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idCoul", DbType:="Int NOT NULL")>  _
+		Public Property idCoul() As Integer
+			Get
+				Return Me._idCoul
+			End Get
+			Set
+				If ((Me._idCoul = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idCoul = value
+					Me.SendPropertyChanged("idCoul")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idTail", DbType:="Int NOT NULL")>  _
+		Public Property idTail() As Integer
+			Get
+				Return Me._idTail
+			End Get
+			Set
+				If ((Me._idTail = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idTail = value
+					Me.SendPropertyChanged("idTail")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_dernierPA", DbType:="Decimal(19,2) NOT NULL")>  _
+		Public Property dernierPA() As Decimal
+			Get
+				Return Me._dernierPA
+			End Get
+			Set
+				If ((Me._dernierPA = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._dernierPA = value
+					Me.SendPropertyChanged("dernierPA")
+				End If
+			End Set
+		End Property
+		
+		<Association(Name:="Model_Article", Storage:="_Model", ThisKey:="idMod", OtherKey:="id", IsForeignKey:=true)>  _
+		Public Property Model() As Model
+			Get
+				Return Me._Model.Entity
+			End Get
+			Set
+				Dim previousValue As Model = Me._Model.Entity
+				If ((Object.Equals(previousValue, value) = false)  _
+							OrElse (Me._Model.HasLoadedOrAssignedValue = false)) Then
+					Me.SendPropertyChanging
+					If ((previousValue Is Nothing)  _
+								= false) Then
+						Me._Model.Entity = Nothing
+						previousValue.Articles.Remove(Me)
+					End If
+					Me._Model.Entity = value
+					If ((value Is Nothing)  _
+								= false) Then
+						value.Articles.Add(Me)
+						Me._idMod = value.id
+					Else
+						Me._idMod = CType(Nothing,Integer)
+					End If
+					Me.SendPropertyChanged("Model")
+				End If
+			End Set
+		End Property
+		
+		Public Event PropertyChanging As PropertyChangingEventHandler Implements INotifyPropertyChanging.PropertyChanging
+		
+		Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+		
+		Protected Overridable Sub SendPropertyChanging()
+			If ((Me.PropertyChangingEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
+			End If
+		End Sub
+		
+		Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
+			If ((Me.PropertyChangedEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
+			End If
+		End Sub
+	End Class
+	
+	<Table(Name:="dbo.Mod_Crit")>  _
+	Public Class Mod_Crit
+		Implements INotifyPropertyChanging, INotifyPropertyChanged
+		
+		Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
+		
+		Private _idMod As Integer
+		
+		Private _idCrit As Integer
+		
+		Private _Model As EntityRef(Of Model)
+		
+		Public Sub New()
+			MyBase.New
+			Me._Model = CType(Nothing,EntityRef(Of Model))
+		End Sub
+		
+		<Column(Storage:="_idMod", DbType:="Int NOT NULL", IsPrimaryKey:=true)>  _
+		Public Property idMod() As Integer
+			Get
+				Return Me._idMod
+			End Get
+			Set
+				If ((Me._idMod = value)  _
+							= false) Then
+					If (Me._Model.HasLoadedOrAssignedValue = true) Then
+						Throw New ForeignKeyReferenceAlreadyHasValueException
+					End If
+					Me.SendPropertyChanging
+					Me._idMod = value
+					Me.SendPropertyChanged("idMod")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idCrit", DbType:="Int NOT NULL", IsPrimaryKey:=true)>  _
+		Public Property idCrit() As Integer
+			Get
+				Return Me._idCrit
+			End Get
+			Set
+				If ((Me._idCrit = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idCrit = value
+					Me.SendPropertyChanged("idCrit")
+				End If
+			End Set
+		End Property
+		
+		<Association(Name:="Model_Mod_Crit", Storage:="_Model", ThisKey:="idMod", OtherKey:="id", IsForeignKey:=true)>  _
+		Public Property Model() As Model
+			Get
+				Return Me._Model.Entity
+			End Get
+			Set
+				Dim previousValue As Model = Me._Model.Entity
+				If ((Object.Equals(previousValue, value) = false)  _
+							OrElse (Me._Model.HasLoadedOrAssignedValue = false)) Then
+					Me.SendPropertyChanging
+					If ((previousValue Is Nothing)  _
+								= false) Then
+						Me._Model.Entity = Nothing
+						previousValue.Mod_Crits.Remove(Me)
+					End If
+					Me._Model.Entity = value
+					If ((value Is Nothing)  _
+								= false) Then
+						value.Mod_Crits.Add(Me)
+						Me._idMod = value.id
+					Else
+						Me._idMod = CType(Nothing,Integer)
+					End If
+					Me.SendPropertyChanged("Model")
+				End If
+			End Set
+		End Property
+		
+		Public Event PropertyChanging As PropertyChangingEventHandler Implements INotifyPropertyChanging.PropertyChanging
+		
+		Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+		
+		Protected Overridable Sub SendPropertyChanging()
+			If ((Me.PropertyChangingEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
+			End If
+		End Sub
+		
+		Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
+			If ((Me.PropertyChangedEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
+			End If
+		End Sub
+	End Class
+	
+	<Table(Name:="dbo.FournMag")>  _
+	Public Class FournMag
+		Implements INotifyPropertyChanging, INotifyPropertyChanged
+		
+		Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
+		
+		Private _id As Integer
+		
+		Private _Models As EntitySet(Of Model)
+		
+		Public Sub New()
+			MyBase.New
+			Me._Models = New EntitySet(Of Model)(AddressOf Me.attach_Models, AddressOf Me.detach_Models)
+		End Sub
+		
+		<Column(Storage:="_id", DbType:="Int NOT NULL", IsPrimaryKey:=true)>  _
+		Public Property id() As Integer
+			Get
+				Return Me._id
+			End Get
+			Set
+				If ((Me._id = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._id = value
+					Me.SendPropertyChanged("id")
+				End If
+			End Set
+		End Property
+		
+		<Association(Name:="FournMag_Model", Storage:="_Models", ThisKey:="id", OtherKey:="idFourn")>  _
+		Public Property Models() As EntitySet(Of Model)
+			Get
+				Return Me._Models
+			End Get
+			Set
+				Me._Models.Assign(value)
+			End Set
+		End Property
+		
+		Public Event PropertyChanging As PropertyChangingEventHandler Implements INotifyPropertyChanging.PropertyChanging
+		
+		Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+		
+		Protected Overridable Sub SendPropertyChanging()
+			If ((Me.PropertyChangingEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
+			End If
+		End Sub
+		
+		Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
+			If ((Me.PropertyChangedEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
+			End If
+		End Sub
+		
+		Private Sub attach_Models(ByVal entity As Model)
+			Me.SendPropertyChanging
+			entity.FournMag = Me
+		End Sub
+		
+		Private Sub detach_Models(ByVal entity As Model)
+			Me.SendPropertyChanging
+			entity.FournMag = Nothing
+		End Sub
+	End Class
+	
+	<Table(Name:="dbo.AvAc")>  _
+	Public Class AvAc
+		Implements INotifyPropertyChanging, INotifyPropertyChanged
+		
+		Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
+		
+		Private _id As Integer
+		
+		Private _idMag As Integer
+		
+		Private _montant As Decimal
+		
+		Private _client As String
+		
+		Private _dateAvAc As Date
+		
+		Private _idTicket As Integer
+		
+		Private _idArt As Long
+		
+		Private _obs As String
+		
+		Private _OBBEREX_BonMairies As EntitySet(Of OBBEREX_BonMairie)
+		
+		Private _OBBEREX_BonMairies1 As EntitySet(Of OBBEREX_BonMairie)
+		
+		Public Sub New()
+			MyBase.New
+			Me._OBBEREX_BonMairies = New EntitySet(Of OBBEREX_BonMairie)(AddressOf Me.attach_OBBEREX_BonMairies, AddressOf Me.detach_OBBEREX_BonMairies)
+			Me._OBBEREX_BonMairies1 = New EntitySet(Of OBBEREX_BonMairie)(AddressOf Me.attach_OBBEREX_BonMairies1, AddressOf Me.detach_OBBEREX_BonMairies1)
+		End Sub
+		
+		<Column(Storage:="_id", AutoSync:=AutoSync.OnInsert, DbType:="Int NOT NULL IDENTITY", IsPrimaryKey:=true, IsDbGenerated:=true)>  _
+		Public Property id() As Integer
+			Get
+				Return Me._id
+			End Get
+			Set
+				If ((Me._id = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._id = value
+					Me.SendPropertyChanged("id")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idMag", DbType:="Int NOT NULL")>  _
+		Public Property idMag() As Integer
+			Get
+				Return Me._idMag
+			End Get
+			Set
+				If ((Me._idMag = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idMag = value
+					Me.SendPropertyChanged("idMag")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_montant", DbType:="Decimal(19,2) NOT NULL")>  _
+		Public Property montant() As Decimal
+			Get
+				Return Me._montant
+			End Get
+			Set
+				If ((Me._montant = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._montant = value
+					Me.SendPropertyChanged("montant")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_client", DbType:="VarChar(50) NOT NULL", CanBeNull:=false)>  _
+		Public Property client() As String
+			Get
+				Return Me._client
+			End Get
+			Set
+				If (String.Equals(Me._client, value) = false) Then
+					Me.SendPropertyChanging
+					Me._client = value
+					Me.SendPropertyChanged("client")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_dateAvAc", DbType:="DateTime NOT NULL")>  _
+		Public Property dateAvAc() As Date
+			Get
+				Return Me._dateAvAc
+			End Get
+			Set
+				If ((Me._dateAvAc = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._dateAvAc = value
+					Me.SendPropertyChanged("dateAvAc")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idTicket", DbType:="Int NOT NULL")>  _
+		Public Property idTicket() As Integer
+			Get
+				Return Me._idTicket
+			End Get
+			Set
+				If ((Me._idTicket = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idTicket = value
+					Me.SendPropertyChanged("idTicket")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idArt", DbType:="BigInt NOT NULL")>  _
+		Public Property idArt() As Long
+			Get
+				Return Me._idArt
+			End Get
+			Set
+				If ((Me._idArt = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idArt = value
+					Me.SendPropertyChanged("idArt")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_obs", DbType:="VarChar(MAX)")>  _
+		Public Property obs() As String
+			Get
+				Return Me._obs
+			End Get
+			Set
+				If (String.Equals(Me._obs, value) = false) Then
+					Me.SendPropertyChanging
+					Me._obs = value
+					Me.SendPropertyChanged("obs")
+				End If
+			End Set
+		End Property
+		
+		<Association(Name:="AvAc_OBBEREX_BonMairie", Storage:="_OBBEREX_BonMairies", ThisKey:="id", OtherKey:="idAvoir")>  _
+		Public Property OBBEREX_BonMairies() As EntitySet(Of OBBEREX_BonMairie)
+			Get
+				Return Me._OBBEREX_BonMairies
+			End Get
+			Set
+				Me._OBBEREX_BonMairies.Assign(value)
+			End Set
+		End Property
+		
+		<Association(Name:="AvAc_OBBEREX_BonMairie1", Storage:="_OBBEREX_BonMairies1", ThisKey:="id", OtherKey:="idAvoir2")>  _
+		Public Property OBBEREX_BonMairies1() As EntitySet(Of OBBEREX_BonMairie)
+			Get
+				Return Me._OBBEREX_BonMairies1
+			End Get
+			Set
+				Me._OBBEREX_BonMairies1.Assign(value)
+			End Set
+		End Property
+		
+		Public Event PropertyChanging As PropertyChangingEventHandler Implements INotifyPropertyChanging.PropertyChanging
+		
+		Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+		
+		Protected Overridable Sub SendPropertyChanging()
+			If ((Me.PropertyChangingEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
+			End If
+		End Sub
+		
+		Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
+			If ((Me.PropertyChangedEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
+			End If
+		End Sub
+		
+		Private Sub attach_OBBEREX_BonMairies(ByVal entity As OBBEREX_BonMairie)
+			Me.SendPropertyChanging
+			entity.AvAc = Me
+		End Sub
+		
+		Private Sub detach_OBBEREX_BonMairies(ByVal entity As OBBEREX_BonMairie)
+			Me.SendPropertyChanging
+			entity.AvAc = Nothing
+		End Sub
+		
+		Private Sub attach_OBBEREX_BonMairies1(ByVal entity As OBBEREX_BonMairie)
+			Me.SendPropertyChanging
+			entity.AvAc1 = Me
+		End Sub
+		
+		Private Sub detach_OBBEREX_BonMairies1(ByVal entity As OBBEREX_BonMairie)
+			Me.SendPropertyChanging
+			entity.AvAc1 = Nothing
+		End Sub
+	End Class
+	
+	<Table(Name:="dbo.Critere")>  _
+	Public Class Critere
+		Implements INotifyPropertyChanging, INotifyPropertyChanged
+		
+		Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
+		
+		Private _id As Integer
+		
+		Private _nom As String
+		
+		Public Sub New()
+			MyBase.New
+		End Sub
+		
+		<Column(Storage:="_id", AutoSync:=AutoSync.OnInsert, DbType:="Int NOT NULL IDENTITY", IsPrimaryKey:=true, IsDbGenerated:=true)>  _
+		Public Property id() As Integer
+			Get
+				Return Me._id
+			End Get
+			Set
+				If ((Me._id = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._id = value
+					Me.SendPropertyChanged("id")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_nom", DbType:="VarChar(50) NOT NULL", CanBeNull:=false)>  _
+		Public Property nom() As String
+			Get
+				Return Me._nom
+			End Get
+			Set
+				If (String.Equals(Me._nom, value) = false) Then
+					Me.SendPropertyChanging
+					Me._nom = value
+					Me.SendPropertyChanged("nom")
+				End If
+			End Set
+		End Property
+		
+		Public Event PropertyChanging As PropertyChangingEventHandler Implements INotifyPropertyChanging.PropertyChanging
+		
+		Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+		
+		Protected Overridable Sub SendPropertyChanging()
+			If ((Me.PropertyChangingEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
+			End If
+		End Sub
+		
+		Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
+			If ((Me.PropertyChangedEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
+			End If
+		End Sub
+	End Class
+	
+	<Table(Name:="dbo.Categorie")>  _
+	Public Class Categorie
+		Implements INotifyPropertyChanging, INotifyPropertyChanged
+		
+		Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
+		
+		Private _id As Integer
+		
+		Private _nom As String
+		
+		Public Sub New()
+			MyBase.New
+		End Sub
+		
+		<Column(Storage:="_id", AutoSync:=AutoSync.OnInsert, DbType:="Int NOT NULL IDENTITY", IsPrimaryKey:=true, IsDbGenerated:=true)>  _
+		Public Property id() As Integer
+			Get
+				Return Me._id
+			End Get
+			Set
+				If ((Me._id = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._id = value
+					Me.SendPropertyChanged("id")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_nom", DbType:="VarChar(50) NOT NULL", CanBeNull:=false)>  _
+		Public Property nom() As String
+			Get
+				Return Me._nom
+			End Get
+			Set
+				If (String.Equals(Me._nom, value) = false) Then
+					Me.SendPropertyChanging
+					Me._nom = value
+					Me.SendPropertyChanged("nom")
+				End If
+			End Set
+		End Property
+		
+		Public Event PropertyChanging As PropertyChangingEventHandler Implements INotifyPropertyChanging.PropertyChanging
+		
+		Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+		
+		Protected Overridable Sub SendPropertyChanging()
+			If ((Me.PropertyChangingEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
+			End If
+		End Sub
+		
+		Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
+			If ((Me.PropertyChangedEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
+			End If
+		End Sub
+	End Class
+	
+	<Table(Name:="dbo.SousCategorie")>  _
+	Public Class SousCategorie
+		Implements INotifyPropertyChanging, INotifyPropertyChanged
+		
+		Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
+		
+		Private _id As Integer
+		
+		Private _idCat As Integer
+		
+		Private _nom As String
+		
+		Public Sub New()
+			MyBase.New
+		End Sub
+		
+		<Column(Storage:="_id", AutoSync:=AutoSync.OnInsert, DbType:="Int NOT NULL IDENTITY", IsPrimaryKey:=true, IsDbGenerated:=true)>  _
+		Public Property id() As Integer
+			Get
+				Return Me._id
+			End Get
+			Set
+				If ((Me._id = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._id = value
+					Me.SendPropertyChanged("id")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idCat", DbType:="Int NOT NULL")>  _
+		Public Property idCat() As Integer
+			Get
+				Return Me._idCat
+			End Get
+			Set
+				If ((Me._idCat = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idCat = value
+					Me.SendPropertyChanged("idCat")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_nom", DbType:="VarChar(50) NOT NULL", CanBeNull:=false)>  _
+		Public Property nom() As String
+			Get
+				Return Me._nom
+			End Get
+			Set
+				If (String.Equals(Me._nom, value) = false) Then
+					Me.SendPropertyChanging
+					Me._nom = value
+					Me.SendPropertyChanged("nom")
+				End If
+			End Set
+		End Property
+		
+		Public Event PropertyChanging As PropertyChangingEventHandler Implements INotifyPropertyChanging.PropertyChanging
+		
+		Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+		
+		Protected Overridable Sub SendPropertyChanging()
+			If ((Me.PropertyChangingEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
+			End If
+		End Sub
+		
+		Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
+			If ((Me.PropertyChangedEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
+			End If
+		End Sub
+	End Class
+	
+	<Table(Name:="dbo.couleur")>  _
+	Public Class couleur
+		Implements INotifyPropertyChanging, INotifyPropertyChanged
+		
+		Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
+		
+		Private _id As Integer
+		
+		Private _nom As String
+		
+		Public Sub New()
+			MyBase.New
+		End Sub
+		
+		<Column(Storage:="_id", AutoSync:=AutoSync.OnInsert, DbType:="Int NOT NULL IDENTITY", IsPrimaryKey:=true, IsDbGenerated:=true)>  _
+		Public Property id() As Integer
+			Get
+				Return Me._id
+			End Get
+			Set
+				If ((Me._id = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._id = value
+					Me.SendPropertyChanged("id")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_nom", DbType:="VarChar(50) NOT NULL", CanBeNull:=false)>  _
+		Public Property nom() As String
+			Get
+				Return Me._nom
+			End Get
+			Set
+				If (String.Equals(Me._nom, value) = false) Then
+					Me.SendPropertyChanging
+					Me._nom = value
+					Me.SendPropertyChanged("nom")
+				End If
+			End Set
+		End Property
+		
+		Public Event PropertyChanging As PropertyChangingEventHandler Implements INotifyPropertyChanging.PropertyChanging
+		
+		Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+		
+		Protected Overridable Sub SendPropertyChanging()
+			If ((Me.PropertyChangingEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
+			End If
+		End Sub
+		
+		Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
+			If ((Me.PropertyChangedEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
+			End If
+		End Sub
+	End Class
+	
+	<Table(Name:="dbo.Cat_Gri")>  _
+	Public Class Cat_Gri
+		Implements INotifyPropertyChanging, INotifyPropertyChanged
+		
+		Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
+		
+		Private _idCat As Integer
+		
+		Private _idGri As Integer
+		
+		Public Sub New()
+			MyBase.New
+		End Sub
+		
+		<Column(Storage:="_idCat", DbType:="Int NOT NULL", IsPrimaryKey:=true)>  _
+		Public Property idCat() As Integer
+			Get
+				Return Me._idCat
+			End Get
+			Set
+				If ((Me._idCat = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idCat = value
+					Me.SendPropertyChanged("idCat")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idGri", DbType:="Int NOT NULL", IsPrimaryKey:=true)>  _
+		Public Property idGri() As Integer
+			Get
+				Return Me._idGri
+			End Get
+			Set
+				If ((Me._idGri = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idGri = value
+					Me.SendPropertyChanged("idGri")
+				End If
+			End Set
+		End Property
+		
+		Public Event PropertyChanging As PropertyChangingEventHandler Implements INotifyPropertyChanging.PropertyChanging
+		
+		Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+		
+		Protected Overridable Sub SendPropertyChanging()
+			If ((Me.PropertyChangingEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
+			End If
+		End Sub
+		
+		Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
+			If ((Me.PropertyChangedEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
+			End If
+		End Sub
+	End Class
+	
+	<Table(Name:="dbo.Gri_Tail")>  _
+	Public Class Gri_Tail
+		Implements INotifyPropertyChanging, INotifyPropertyChanged
+		
+		Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
+		
+		Private _idGri As Integer
+		
+		Private _idTail As Integer
+		
+		Public Sub New()
+			MyBase.New
+		End Sub
+		
+		<Column(Storage:="_idGri", DbType:="Int NOT NULL", IsPrimaryKey:=true)>  _
+		Public Property idGri() As Integer
+			Get
+				Return Me._idGri
+			End Get
+			Set
+				If ((Me._idGri = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idGri = value
+					Me.SendPropertyChanged("idGri")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idTail", DbType:="Int NOT NULL", IsPrimaryKey:=true)>  _
+		Public Property idTail() As Integer
+			Get
+				Return Me._idTail
+			End Get
+			Set
+				If ((Me._idTail = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idTail = value
+					Me.SendPropertyChanged("idTail")
+				End If
+			End Set
+		End Property
+		
+		Public Event PropertyChanging As PropertyChangingEventHandler Implements INotifyPropertyChanging.PropertyChanging
+		
+		Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+		
+		Protected Overridable Sub SendPropertyChanging()
+			If ((Me.PropertyChangingEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
+			End If
+		End Sub
+		
+		Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
+			If ((Me.PropertyChangedEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
+			End If
+		End Sub
+	End Class
+	
+	<Table(Name:="dbo.Cat_Gam")>  _
+	Public Class Cat_Gam
+		Implements INotifyPropertyChanging, INotifyPropertyChanged
+		
+		Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
+		
+		Private _idCat As Integer
+		
+		Private _idGam As Integer
+		
+		Public Sub New()
+			MyBase.New
+		End Sub
+		
+		<Column(Storage:="_idCat", DbType:="Int NOT NULL", IsPrimaryKey:=true)>  _
+		Public Property idCat() As Integer
+			Get
+				Return Me._idCat
+			End Get
+			Set
+				If ((Me._idCat = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idCat = value
+					Me.SendPropertyChanged("idCat")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idGam", DbType:="Int NOT NULL", IsPrimaryKey:=true)>  _
+		Public Property idGam() As Integer
+			Get
+				Return Me._idGam
+			End Get
+			Set
+				If ((Me._idGam = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idGam = value
+					Me.SendPropertyChanged("idGam")
+				End If
+			End Set
+		End Property
+		
+		Public Event PropertyChanging As PropertyChangingEventHandler Implements INotifyPropertyChanging.PropertyChanging
+		
+		Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+		
+		Protected Overridable Sub SendPropertyChanging()
+			If ((Me.PropertyChangingEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
+			End If
+		End Sub
+		
+		Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
+			If ((Me.PropertyChangedEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
+			End If
+		End Sub
+	End Class
+	
+	<Table(Name:="dbo.CouleursModeles")>  _
+	Public Class CouleursModele
+		Implements INotifyPropertyChanging, INotifyPropertyChanged
+		
+		Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
+		
+		Private _idMod As Integer
+		
+		Private _idCoul As Integer
+		
+		Private _couleur As String
+		
+		Public Sub New()
+			MyBase.New
+		End Sub
+		
+		<Column(Storage:="_idMod", DbType:="Int NOT NULL")>  _
+		Public Property idMod() As Integer
+			Get
+				Return Me._idMod
+			End Get
+			Set
+				If ((Me._idMod = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idMod = value
+					Me.SendPropertyChanged("idMod")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idCoul", DbType:="Int NOT NULL")>  _
+		Public Property idCoul() As Integer
+			Get
+				Return Me._idCoul
+			End Get
+			Set
+				If ((Me._idCoul = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idCoul = value
+					Me.SendPropertyChanged("idCoul")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_couleur", DbType:="VarChar(50) NOT NULL", CanBeNull:=false)>  _
+		Public Property couleur() As String
+			Get
+				Return Me._couleur
+			End Get
+			Set
+				If (String.Equals(Me._couleur, value) = false) Then
+					Me.SendPropertyChanging
+					Me._couleur = value
+					Me.SendPropertyChanged("couleur")
+				End If
+			End Set
+		End Property
+		
+		Public Event PropertyChanging As PropertyChangingEventHandler Implements INotifyPropertyChanging.PropertyChanging
+		
+		Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+		
+		Protected Overridable Sub SendPropertyChanging()
+			If ((Me.PropertyChangingEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
+			End If
+		End Sub
+		
+		Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
+			If ((Me.PropertyChangedEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
+			End If
+		End Sub
+	End Class
+	
+	<Table(Name:="dbo.StockMag")>  _
+	Public Class StockMag
+		Implements INotifyPropertyChanging, INotifyPropertyChanged
+		
+		Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
+		
+		Private _idArt As Long
+		
+		Private _idMag As Integer
+		
+		Private _quantite As Decimal
+		
+		Private _prixVente As Decimal
+		
+		Public Sub New()
+			MyBase.New
+		End Sub
+		
+		<Column(Storage:="_idArt", DbType:="BigInt NOT NULL", IsPrimaryKey:=true)>  _
+		Public Property idArt() As Long
+			Get
+				Return Me._idArt
+			End Get
+			Set
+				If ((Me._idArt = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idArt = value
+					Me.SendPropertyChanged("idArt")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idMag", DbType:="Int NOT NULL", IsPrimaryKey:=true)>  _
+		Public Property idMag() As Integer
+			Get
+				Return Me._idMag
+			End Get
+			Set
+				If ((Me._idMag = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idMag = value
+					Me.SendPropertyChanged("idMag")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_quantite", DbType:="Decimal(19,3) NOT NULL")>  _
+		Public Property quantite() As Decimal
+			Get
+				Return Me._quantite
+			End Get
+			Set
+				If ((Me._quantite = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._quantite = value
+					Me.SendPropertyChanged("quantite")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_prixVente", DbType:="Decimal(19,2) NOT NULL")>  _
+		Public Property prixVente() As Decimal
+			Get
+				Return Me._prixVente
+			End Get
+			Set
+				If ((Me._prixVente = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._prixVente = value
+					Me.SendPropertyChanged("prixVente")
+				End If
+			End Set
+		End Property
+		
+		Public Event PropertyChanging As PropertyChangingEventHandler Implements INotifyPropertyChanging.PropertyChanging
+		
+		Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+		
+		Protected Overridable Sub SendPropertyChanging()
+			If ((Me.PropertyChangingEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
+			End If
+		End Sub
+		
+		Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
+			If ((Me.PropertyChangedEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
+			End If
+		End Sub
+	End Class
+	
+	<Table(Name:="dbo.LivraisonRetour")>  _
+	Public Class LivraisonRetour
+		Implements INotifyPropertyChanging, INotifyPropertyChanged
+		
+		Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
+		
+		Private _id As Integer
+		
+		Private _type As Integer
+		
+		Private _idMag As Integer
+		
+		Private _idFourn As Integer
+		
+		Private _numero As String
+		
+		Private _dateLivr As Date
+		
+		Private _obs As String
+		
+		Private _remise As Decimal
+		
+		Private _pointe As Byte
+		
+		Private _comRetro As Decimal
+		
+		Private _totAtypique As Decimal
+		
+		Private _LigneLivrs As EntitySet(Of LigneLivr)
+		
+		Public Sub New()
+			MyBase.New
+			Me._LigneLivrs = New EntitySet(Of LigneLivr)(AddressOf Me.attach_LigneLivrs, AddressOf Me.detach_LigneLivrs)
+		End Sub
+		
+		<Column(Storage:="_id", AutoSync:=AutoSync.OnInsert, DbType:="Int NOT NULL IDENTITY", IsPrimaryKey:=true, IsDbGenerated:=true)>  _
+		Public Property id() As Integer
+			Get
+				Return Me._id
+			End Get
+			Set
+				If ((Me._id = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._id = value
+					Me.SendPropertyChanged("id")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_type", DbType:="Int NOT NULL")>  _
+		Public Property type() As Integer
+			Get
+				Return Me._type
+			End Get
+			Set
+				If ((Me._type = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._type = value
+					Me.SendPropertyChanged("type")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idMag", DbType:="Int NOT NULL")>  _
+		Public Property idMag() As Integer
+			Get
+				Return Me._idMag
+			End Get
+			Set
+				If ((Me._idMag = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idMag = value
+					Me.SendPropertyChanged("idMag")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idFourn", DbType:="Int NOT NULL")>  _
+		Public Property idFourn() As Integer
+			Get
+				Return Me._idFourn
+			End Get
+			Set
+				If ((Me._idFourn = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idFourn = value
+					Me.SendPropertyChanged("idFourn")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_numero", DbType:="VarChar(20) NOT NULL", CanBeNull:=false)>  _
+		Public Property numero() As String
+			Get
+				Return Me._numero
+			End Get
+			Set
+				If (String.Equals(Me._numero, value) = false) Then
+					Me.SendPropertyChanging
+					Me._numero = value
+					Me.SendPropertyChanged("numero")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_dateLivr", DbType:="SmallDateTime NOT NULL")>  _
+		Public Property dateLivr() As Date
+			Get
+				Return Me._dateLivr
+			End Get
+			Set
+				If ((Me._dateLivr = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._dateLivr = value
+					Me.SendPropertyChanged("dateLivr")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_obs", DbType:="VarChar(255)")>  _
+		Public Property obs() As String
+			Get
+				Return Me._obs
+			End Get
+			Set
+				If (String.Equals(Me._obs, value) = false) Then
+					Me.SendPropertyChanging
+					Me._obs = value
+					Me.SendPropertyChanged("obs")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_remise", DbType:="Decimal(19,2) NOT NULL")>  _
+		Public Property remise() As Decimal
+			Get
+				Return Me._remise
+			End Get
+			Set
+				If ((Me._remise = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._remise = value
+					Me.SendPropertyChanged("remise")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_pointe", DbType:="TinyInt NOT NULL")>  _
+		Public Property pointe() As Byte
+			Get
+				Return Me._pointe
+			End Get
+			Set
+				If ((Me._pointe = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._pointe = value
+					Me.SendPropertyChanged("pointe")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_comRetro", DbType:="Decimal(19,2) NOT NULL")>  _
+		Public Property comRetro() As Decimal
+			Get
+				Return Me._comRetro
+			End Get
+			Set
+				If ((Me._comRetro = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._comRetro = value
+					Me.SendPropertyChanged("comRetro")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_totAtypique", DbType:="Decimal(19,2) NOT NULL")>  _
+		Public Property totAtypique() As Decimal
+			Get
+				Return Me._totAtypique
+			End Get
+			Set
+				If ((Me._totAtypique = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._totAtypique = value
+					Me.SendPropertyChanged("totAtypique")
+				End If
+			End Set
+		End Property
+		
+		<Association(Name:="LivraisonRetour_LigneLivr", Storage:="_LigneLivrs", ThisKey:="id", OtherKey:="idLivr")>  _
+		Public Property LigneLivrs() As EntitySet(Of LigneLivr)
+			Get
+				Return Me._LigneLivrs
+			End Get
+			Set
+				Me._LigneLivrs.Assign(value)
+			End Set
+		End Property
+		
+		Public Event PropertyChanging As PropertyChangingEventHandler Implements INotifyPropertyChanging.PropertyChanging
+		
+		Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+		
+		Protected Overridable Sub SendPropertyChanging()
+			If ((Me.PropertyChangingEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
+			End If
+		End Sub
+		
+		Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
+			If ((Me.PropertyChangedEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
+			End If
+		End Sub
+		
+		Private Sub attach_LigneLivrs(ByVal entity As LigneLivr)
+			Me.SendPropertyChanging
+			entity.LivraisonRetour = Me
+		End Sub
+		
+		Private Sub detach_LigneLivrs(ByVal entity As LigneLivr)
+			Me.SendPropertyChanging
+			entity.LivraisonRetour = Nothing
+		End Sub
+	End Class
+	
+	<Table(Name:="dbo.LigneLivr")>  _
+	Public Class LigneLivr
+		Implements INotifyPropertyChanging, INotifyPropertyChanged
+		
+		Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
+		
+		Private _id As Integer
+		
+		Private _idLivr As Integer
+		
+		Private _idArt As Long
+		
+		Private _quantite As Decimal
+		
+		Private _prixAchat As Decimal
+		
+		Private _prixVente As Decimal
+		
+		Private _prixAchatExpediteur As Decimal
+		
+		Private _LivraisonRetour As EntityRef(Of LivraisonRetour)
+		
+		Public Sub New()
+			MyBase.New
+			Me._LivraisonRetour = CType(Nothing,EntityRef(Of LivraisonRetour))
+		End Sub
+		
+		<Column(Storage:="_id", AutoSync:=AutoSync.OnInsert, DbType:="Int NOT NULL IDENTITY", IsPrimaryKey:=true, IsDbGenerated:=true)>  _
+		Public Property id() As Integer
+			Get
+				Return Me._id
+			End Get
+			Set
+				If ((Me._id = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._id = value
+					Me.SendPropertyChanged("id")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idLivr", DbType:="Int NOT NULL")>  _
+		Public Property idLivr() As Integer
+			Get
+				Return Me._idLivr
+			End Get
+			Set
+				If ((Me._idLivr = value)  _
+							= false) Then
+					If (Me._LivraisonRetour.HasLoadedOrAssignedValue = true) Then
+						Throw New ForeignKeyReferenceAlreadyHasValueException
+					End If
+					Me.SendPropertyChanging
+					Me._idLivr = value
+					Me.SendPropertyChanged("idLivr")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idArt", DbType:="BigInt NOT NULL")>  _
+		Public Property idArt() As Long
+			Get
+				Return Me._idArt
+			End Get
+			Set
+				If ((Me._idArt = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idArt = value
+					Me.SendPropertyChanged("idArt")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_quantite", DbType:="Decimal(19,3) NOT NULL")>  _
+		Public Property quantite() As Decimal
+			Get
+				Return Me._quantite
+			End Get
+			Set
+				If ((Me._quantite = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._quantite = value
+					Me.SendPropertyChanged("quantite")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_prixAchat", DbType:="Decimal(19,2) NOT NULL")>  _
+		Public Property prixAchat() As Decimal
+			Get
+				Return Me._prixAchat
+			End Get
+			Set
+				If ((Me._prixAchat = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._prixAchat = value
+					Me.SendPropertyChanged("prixAchat")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_prixVente", DbType:="Decimal(19,2) NOT NULL")>  _
+		Public Property prixVente() As Decimal
+			Get
+				Return Me._prixVente
+			End Get
+			Set
+				If ((Me._prixVente = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._prixVente = value
+					Me.SendPropertyChanged("prixVente")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_prixAchatExpediteur", DbType:="Decimal(19,2) NOT NULL")>  _
+		Public Property prixAchatExpediteur() As Decimal
+			Get
+				Return Me._prixAchatExpediteur
+			End Get
+			Set
+				If ((Me._prixAchatExpediteur = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._prixAchatExpediteur = value
+					Me.SendPropertyChanged("prixAchatExpediteur")
+				End If
+			End Set
+		End Property
+		
+		<Association(Name:="LivraisonRetour_LigneLivr", Storage:="_LivraisonRetour", ThisKey:="idLivr", OtherKey:="id", IsForeignKey:=true)>  _
+		Public Property LivraisonRetour() As LivraisonRetour
+			Get
+				Return Me._LivraisonRetour.Entity
+			End Get
+			Set
+				Dim previousValue As LivraisonRetour = Me._LivraisonRetour.Entity
+				If ((Object.Equals(previousValue, value) = false)  _
+							OrElse (Me._LivraisonRetour.HasLoadedOrAssignedValue = false)) Then
+					Me.SendPropertyChanging
+					If ((previousValue Is Nothing)  _
+								= false) Then
+						Me._LivraisonRetour.Entity = Nothing
+						previousValue.LigneLivrs.Remove(Me)
+					End If
+					Me._LivraisonRetour.Entity = value
+					If ((value Is Nothing)  _
+								= false) Then
+						value.LigneLivrs.Add(Me)
+						Me._idLivr = value.id
+					Else
+						Me._idLivr = CType(Nothing,Integer)
+					End If
+					Me.SendPropertyChanged("LivraisonRetour")
+				End If
+			End Set
+		End Property
+		
+		Public Event PropertyChanging As PropertyChangingEventHandler Implements INotifyPropertyChanging.PropertyChanging
+		
+		Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+		
+		Protected Overridable Sub SendPropertyChanging()
+			If ((Me.PropertyChangingEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
+			End If
+		End Sub
+		
+		Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
+			If ((Me.PropertyChangedEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
+			End If
+		End Sub
+	End Class
+	
+	<Table(Name:="dbo.Colis")>  _
+	Public Class Coli
+		Implements INotifyPropertyChanging, INotifyPropertyChanged
+		
+		Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
+		
+		Private _id As Long
+		
+		Private _nom As String
+		
+		Private _codeB_EAN As String
+		
+		Private _pv As Decimal
+		
+		Private _grille As String
+		
+		Private _colisage As String
+		
+		Private _qtt As Integer
+		
+		Private _ColisDetails As EntitySet(Of ColisDetail)
+		
+		Public Sub New()
+			MyBase.New
+			Me._ColisDetails = New EntitySet(Of ColisDetail)(AddressOf Me.attach_ColisDetails, AddressOf Me.detach_ColisDetails)
+		End Sub
+		
+		<Column(Storage:="_id", DbType:="BigInt NOT NULL", IsPrimaryKey:=true)>  _
+		Public Property id() As Long
+			Get
+				Return Me._id
+			End Get
+			Set
+				If ((Me._id = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._id = value
+					Me.SendPropertyChanged("id")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_nom", DbType:="VarChar(100) NOT NULL", CanBeNull:=false)>  _
+		Public Property nom() As String
+			Get
+				Return Me._nom
+			End Get
+			Set
+				If (String.Equals(Me._nom, value) = false) Then
+					Me.SendPropertyChanging
+					Me._nom = value
+					Me.SendPropertyChanged("nom")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_codeB_EAN", DbType:="VarChar(13) NOT NULL", CanBeNull:=false)>  _
+		Public Property codeB_EAN() As String
+			Get
+				Return Me._codeB_EAN
+			End Get
+			Set
+				If (String.Equals(Me._codeB_EAN, value) = false) Then
+					Me.SendPropertyChanging
+					Me._codeB_EAN = value
+					Me.SendPropertyChanged("codeB_EAN")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_pv", DbType:="Decimal(19,2) NOT NULL")>  _
+		Public Property pv() As Decimal
+			Get
+				Return Me._pv
+			End Get
+			Set
+				If ((Me._pv = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._pv = value
+					Me.SendPropertyChanged("pv")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_grille", DbType:="VarChar(50)")>  _
+		Public Property grille() As String
+			Get
+				Return Me._grille
+			End Get
+			Set
+				If (String.Equals(Me._grille, value) = false) Then
+					Me.SendPropertyChanging
+					Me._grille = value
+					Me.SendPropertyChanged("grille")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_colisage", DbType:="VarChar(50)")>  _
+		Public Property colisage() As String
+			Get
+				Return Me._colisage
+			End Get
+			Set
+				If (String.Equals(Me._colisage, value) = false) Then
+					Me.SendPropertyChanging
+					Me._colisage = value
+					Me.SendPropertyChanged("colisage")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_qtt", DbType:="Int NOT NULL")>  _
+		Public Property qtt() As Integer
+			Get
+				Return Me._qtt
+			End Get
+			Set
+				If ((Me._qtt = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._qtt = value
+					Me.SendPropertyChanged("qtt")
+				End If
+			End Set
+		End Property
+		
+		<Association(Name:="Coli_ColisDetail", Storage:="_ColisDetails", ThisKey:="id", OtherKey:="idColis")>  _
+		Public Property ColisDetails() As EntitySet(Of ColisDetail)
+			Get
+				Return Me._ColisDetails
+			End Get
+			Set
+				Me._ColisDetails.Assign(value)
+			End Set
+		End Property
+		
+		Public Event PropertyChanging As PropertyChangingEventHandler Implements INotifyPropertyChanging.PropertyChanging
+		
+		Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+		
+		Protected Overridable Sub SendPropertyChanging()
+			If ((Me.PropertyChangingEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
+			End If
+		End Sub
+		
+		Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
+			If ((Me.PropertyChangedEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
+			End If
+		End Sub
+		
+		Private Sub attach_ColisDetails(ByVal entity As ColisDetail)
+			Me.SendPropertyChanging
+			entity.Coli = Me
+		End Sub
+		
+		Private Sub detach_ColisDetails(ByVal entity As ColisDetail)
+			Me.SendPropertyChanging
+			entity.Coli = Nothing
+		End Sub
+	End Class
+	
+	<Table(Name:="dbo.ColisDetail")>  _
+	Public Class ColisDetail
+		Implements INotifyPropertyChanging, INotifyPropertyChanged
+		
+		Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
+		
+		Private _id As Integer
+		
+		Private _idColis As Long
+		
+		Private _idArt As Long
+		
+		Private _qtt As Decimal
+		
+		Private _Coli As EntityRef(Of Coli)
+		
+		Public Sub New()
+			MyBase.New
+			Me._Coli = CType(Nothing,EntityRef(Of Coli))
+		End Sub
+		
+		<Column(Storage:="_id", AutoSync:=AutoSync.OnInsert, DbType:="Int NOT NULL IDENTITY", IsPrimaryKey:=true, IsDbGenerated:=true)>  _
+		Public Property id() As Integer
+			Get
+				Return Me._id
+			End Get
+			Set
+				If ((Me._id = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._id = value
+					Me.SendPropertyChanged("id")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idColis", DbType:="BigInt NOT NULL")>  _
+		Public Property idColis() As Long
+			Get
+				Return Me._idColis
+			End Get
+			Set
+				If ((Me._idColis = value)  _
+							= false) Then
+					If (Me._Coli.HasLoadedOrAssignedValue = true) Then
+						Throw New ForeignKeyReferenceAlreadyHasValueException
+					End If
+					Me.SendPropertyChanging
+					Me._idColis = value
+					Me.SendPropertyChanged("idColis")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idArt", DbType:="BigInt NOT NULL")>  _
+		Public Property idArt() As Long
+			Get
+				Return Me._idArt
+			End Get
+			Set
+				If ((Me._idArt = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idArt = value
+					Me.SendPropertyChanged("idArt")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_qtt", DbType:="Decimal(19,3) NOT NULL")>  _
+		Public Property qtt() As Decimal
+			Get
+				Return Me._qtt
+			End Get
+			Set
+				If ((Me._qtt = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._qtt = value
+					Me.SendPropertyChanged("qtt")
+				End If
+			End Set
+		End Property
+		
+		<Association(Name:="Coli_ColisDetail", Storage:="_Coli", ThisKey:="idColis", OtherKey:="id", IsForeignKey:=true)>  _
+		Public Property Coli() As Coli
+			Get
+				Return Me._Coli.Entity
+			End Get
+			Set
+				Dim previousValue As Coli = Me._Coli.Entity
+				If ((Object.Equals(previousValue, value) = false)  _
+							OrElse (Me._Coli.HasLoadedOrAssignedValue = false)) Then
+					Me.SendPropertyChanging
+					If ((previousValue Is Nothing)  _
+								= false) Then
+						Me._Coli.Entity = Nothing
+						previousValue.ColisDetails.Remove(Me)
+					End If
+					Me._Coli.Entity = value
+					If ((value Is Nothing)  _
+								= false) Then
+						value.ColisDetails.Add(Me)
+						Me._idColis = value.id
+					Else
+						Me._idColis = CType(Nothing,Long)
+					End If
+					Me.SendPropertyChanged("Coli")
+				End If
+			End Set
+		End Property
+		
+		Public Event PropertyChanging As PropertyChangingEventHandler Implements INotifyPropertyChanging.PropertyChanging
+		
+		Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+		
+		Protected Overridable Sub SendPropertyChanging()
+			If ((Me.PropertyChangingEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
+			End If
+		End Sub
+		
+		Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
+			If ((Me.PropertyChangedEvent Is Nothing)  _
+						= false) Then
+				RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
+			End If
+		End Sub
+	End Class
+	
+	<Table(Name:="dbo.LigneLivrColis")>  _
+	Public Class LigneLivrColi
+		Implements INotifyPropertyChanging, INotifyPropertyChanged
+		
+		Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
+		
+		Private _idLivr As Integer
+		
+		Private _idColis As Long
+		
+		Private _quantite As Integer
+		
+		Public Sub New()
+			MyBase.New
+		End Sub
+		
+		<Column(Storage:="_idLivr", DbType:="Int NOT NULL", IsPrimaryKey:=true)>  _
+		Public Property idLivr() As Integer
+			Get
+				Return Me._idLivr
+			End Get
+			Set
+				If ((Me._idLivr = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idLivr = value
+					Me.SendPropertyChanged("idLivr")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idColis", DbType:="BigInt NOT NULL", IsPrimaryKey:=true)>  _
+		Public Property idColis() As Long
+			Get
+				Return Me._idColis
+			End Get
+			Set
+				If ((Me._idColis = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._idColis = value
+					Me.SendPropertyChanged("idColis")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_quantite", DbType:="Int NOT NULL")>  _
+		Public Property quantite() As Integer
+			Get
+				Return Me._quantite
+			End Get
+			Set
+				If ((Me._quantite = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._quantite = value
+					Me.SendPropertyChanged("quantite")
 				End If
 			End Set
 		End Property
