@@ -140,7 +140,6 @@ Partial Class frmSortieMatierePremiere
         '
         'btOK
         '
-        Me.btOK.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.btOK.Location = New System.Drawing.Point(371, 270)
         Me.btOK.Name = "btOK"
         Me.btOK.Size = New System.Drawing.Size(64, 23)

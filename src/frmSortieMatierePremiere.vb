@@ -161,10 +161,10 @@ Friend Class frmSortieMatierePremiere
 
   
     Private Sub BtOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btOK.Click
-        ' btOK carries DialogResult OK, so setting None here keeps the dialog open until an
-        ' article has been validated.
-        If (_ligne.idArt = -1) Then
-            Me.DialogResult = System.Windows.Forms.DialogResult.None
+        ' btOK carries no DialogResult: the dialog closes with OK only once an article has been
+        ' validated, and stays open while none is.
+        If (_ligne.idArt <> -1) Then
+            Me.DialogResult = System.Windows.Forms.DialogResult.OK
         End If
     End Sub
 End Class

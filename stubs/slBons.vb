@@ -42,7 +42,7 @@ Namespace Syvoza.slBons
 
     ''' <summary>
     ''' Barcode entry of a note: each EAN read adds its article (or one more of it) to the lines; Valider
-    ''' saves the note through SaveBonDefinitif and closes, unless that set DialogResult None.
+    ''' saves the note through SaveBonDefinitif and closes, unless that set DialogResult None or failed.
     ''' </summary>
     Public Class frmSaisieCB
         Inherits Form
@@ -50,7 +50,7 @@ Namespace Syvoza.slBons
         Private ReadOnly tbQtt As New TextBox With {.Location = New Point(180, 28), .Width = 60, .Text = "1"}
         Private ReadOnly btAjouter As New Button With {.Location = New Point(248, 26), .Text = "Ajouter"}
         Private ReadOnly lvLignes As New ListView With {.Location = New Point(12, 58), .Size = New Size(376, 200), .View = View.Details}
-        Private WithEvents btValider As New Button With {.Location = New Point(232, 266), .Text = "Valider", .DialogResult = DialogResult.OK}
+        Private ReadOnly btValider As New Button With {.Location = New Point(232, 266), .Text = "Valider", .DialogResult = DialogResult.OK}
         Private typeBon As TypeBon
         Public Property IdMag As Integer = slBase.defs.MyPoste.IdMag
         Public Property NumBon As String
@@ -101,15 +101,21 @@ Namespace Syvoza.slBons
             tbQtt.Text = "1"
         End Sub
 
-        Private Sub btValider_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btValider.Click
+        ''' <summary>
+        ''' Valider (DialogResult OK) saves the note here, as the form starts closing; it stays open when the note
+        ''' has no line, when the save fails (its message shown) or when SaveBonDefinitif set DialogResult None.
+        ''' </summary>
+        Private Sub frmSaisieCB_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+            If DialogResult <> DialogResult.OK Then Return
             If Lignes.Count = 0 Then
-                DialogResult = DialogResult.None
+                e.Cancel = True
                 Return
             End If
             Try
                 SaveBonDefinitif()
+                e.Cancel = DialogResult = DialogResult.None
             Catch ex As Exception
-                DialogResult = DialogResult.None
+                e.Cancel = True
                 SyvozaMessage.Show(ex.Message, "Erreur")
             End Try
         End Sub

@@ -10,7 +10,7 @@ Namespace Syvoza.slFidele
         Inherits Form
         Private ReadOnly lbClients As New ListBox With {.Location = New Point(12, 12), .Size = New Size(260, 150)}
         Private ReadOnly tbNom As New TextBox With {.Location = New Point(110, 170), .Width = 162}
-        Private WithEvents btOK As New Button With {.Text = "OK", .DialogResult = DialogResult.OK, .Location = New Point(116, 200)}
+        Private WithEvents btOK As New Button With {.Text = "OK", .Location = New Point(116, 200)}
         Public Property idClient As Integer
 
         Public Sub New()
@@ -34,8 +34,9 @@ Namespace Syvoza.slFidele
             ElseIf lbClients.SelectedItem IsNot Nothing Then
                 idClient = CType(lbClients.SelectedItem, slTools.ListItem).ID
             Else
-                DialogResult = DialogResult.None
+                Return
             End If
+            DialogResult = DialogResult.OK
         End Sub
     End Class
 

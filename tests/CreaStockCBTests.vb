@@ -17,8 +17,8 @@ Public Class CreaStockCBTests
     End Sub
 
     ''' <summary>
-    ''' Scans one of each article and validates; the raw-material dialog gets the given answer; a note left open
-    ''' afterwards is cancelled.
+    ''' Scans one of each article and validates; the raw-material dialogs get the given answers; a note still open
+    ''' afterwards is validated once more, then cancelled.
     ''' </summary>
     Private Sub Saisie(ByVal ParamArray matierePremiere() As Action(Of Form))
         Dim saisie As Action(Of Form) =
@@ -28,7 +28,10 @@ Public Class CreaStockCBTests
                     Dialogs.Click(f, "Ajouter")
                 Next
                 Dialogs.Click(f, "Valider")
-                If f.DialogResult = DialogResult.None Then Dialogs.Click(f, "Annuler")
+                Dialogs.Later(f, Sub()
+                                     Dialogs.Click(f, "Valider")
+                                     Dialogs.Later(f, Sub() Dialogs.Click(f, "Annuler"))
+                                 End Sub)
             End Sub
         Using d As New Dialogs({saisie}.Concat(matierePremiere).ToArray())
             frmDetail.CreaStockCB()
@@ -64,22 +67,39 @@ Public Class CreaStockCBTests
     End Sub
 
     <Fact>
-    Public Sub CreaStockCB_Ignore_WritesTheNoteAlone()
+    Public Sub CreaStockCB_Revenir_KeepsTheNoteOpenWithItsLines()
         Donnees(100D)
-        Saisie(Sub(f) Dialogs.Click(f, "Ne pas utiliser de matière première"))
+        Saisie(Sub(f) Dialogs.Click(f, "Revenir à la création de stock"), Sub(f) Dialogs.Click(f, "Ne pas utiliser de matière première"))
+        ' Validated again, the note is written alone, with both lines.
+        Assert.Equal(2, Db.Count("LigneLivr", """idLivr"" = (SELECT ""id"" FROM dbo.""LivraisonRetour"" WHERE ""type"" = 7)"))
         Assert.Equal(1, Db.Count("LivraisonRetour"))
         Assert.Equal(1D, Db.Stock(jupeNoire, MyPoste.IdMag))
         Assert.Equal(100D, Db.Stock(matiere, gIdDepot))
     End Sub
 
     <Fact>
-    Public Sub CreaStockCB_NotEnoughRawMaterial_IsRefused()
-        Donnees(2D)
+    Public Sub CreaStockCB_ValiderWithoutRawMaterial_KeepsTheDialogOpen()
+        Donnees(100D)
+        ' A second raw material LAINE has 2 in stock, short of the 3 needed.
+        Dim laine = Db.Article("LAINE", "ECRU", 4D, gIdDepot, 2D)
+        Db.Exec("INSERT INTO dbo.""Mod_Crit"" SELECT a.""idMod"", m.""idCrit"" FROM dbo.""Article"" a, dbo.""Mod_Crit"" m WHERE a.""id"" = @p0", laine)
+        Dim choisir = Sub(f As Form, nom As String)
+                          Dim cb = Dialogs.Controls(Of C1.Win.C1List.C1Combo)(f)(0)
+                          cb.SelectedIndex = cb.FindStringExact(nom)
+                      End Sub
         Dim msg As New List(Of String)
-        ' The stock message comes first; Valider is then refused and the user goes back to the note, which is cancelled.
-        Saisie(ChoixMatiere(New List(Of String), "Valider", "Revenir à la création de stock"), Dialogs.Read(msg))
+        ' LAINE shows the stock message and Valider is refused; the dialog stays open for FIL, then Valider.
+        Saisie(Sub(f)
+                   choisir(f, "LAINE")
+                   Dialogs.Click(f, "Valider")
+                   Dialogs.Later(f, Sub()
+                                        choisir(f, "FIL")
+                                        Dialogs.Click(f, "Valider")
+                                    End Sub)
+               End Sub, Dialogs.Read(msg))
         Assert.Contains("La quantité de matière première en stock (2) est insuffisante", msg)
-        Assert.Equal(0, Db.Count("LivraisonRetour"))
-        Assert.Equal(2D, Db.Stock(matiere, gIdDepot))
+        Assert.Equal(2D, Db.Stock(laine, gIdDepot))
+        Assert.Equal(97D, Db.Stock(matiere, gIdDepot))
+        Assert.Equal(1, Db.Count("LivraisonRetour", """type"" = 7"))
     End Sub
 End Class

@@ -125,6 +125,19 @@ Public Class Dialogs
     End Sub
 
     ''' <summary>
+    ''' Runs a next step on the form once the messages of the last one are handled, as a user's next click would;
+    ''' nothing runs on a form that has closed meanwhile.
+    ''' </summary>
+    Public Shared Sub Later(ByVal f As Form, ByVal etape As Action)
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               t.Dispose()
+                               If f.Visible Then etape()
+                           End Sub
+        t.Start()
+    End Sub
+
+    ''' <summary>
     ''' Answers a file or text prompt with the given text.
     ''' </summary>
     Public Shared Function Input(ByVal text As String) As Action(Of Form)
