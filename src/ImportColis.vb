@@ -129,6 +129,8 @@ Public Class ImportColis
                     End Try
 
                     Try
+                        ' The placeholder articles are rolled back with the packs when the save fails.
+                        gTxMgr.StartTransaction()
                         'Creations des articles
                         For Each c As Coli In lstColis
                             Dim idArt As Nullable(Of Long)
@@ -142,10 +144,12 @@ Public Class ImportColis
                         ' pack.
                         dbLinq.Colis.InsertAllOnSubmit(lstColis)
                         dbLinq.SubmitChanges()
+                        gTxMgr.CommitTransaction()
 
                         frmStatus.Hide()
                         msg.ShowDialog("Import colis", "Import terminé")
                     Catch ex As Exception
+                        gTxMgr.RollbackTransaction()
                         msg.AddLine("Erreur de sauvegarde")
                         msg.Add(ex.ToString, slTools.frmExtendedMessage.MessageLevel.slInfo)
 
@@ -197,7 +201,7 @@ Public Class ImportColis
 
                 bl.LigneLivrs.Add(newLigne)
                 totQtt += ligneArt.qtt
-                totPv += ligneArt.pv
+                totPv += ligneArt.pv * ligneArt.qtt
             Next
 
             'Creer le bon 
@@ -240,17 +244,21 @@ Public Class ImportColis
                     colis.qtt += ligneColis.qtt
 
                     'Regroupe tous les colis à imprimer
-                    lstEtiqColisToPrint.Add(ligneColis.idArtColis, ligneColis.qtt)
+                    If lstEtiqColisToPrint.ContainsKey(ligneColis.idArtColis) Then
+                        lstEtiqColisToPrint(ligneColis.idArtColis) += ligneColis.qtt
+                    Else
+                        lstEtiqColisToPrint.Add(ligneColis.idArtColis, ligneColis.qtt)
+                    End If
                 Next
 
                 dbLinq.SubmitChanges()
             End Using
 
-            ' Labels are queued only after the commit.
-            gTxMgr.CommitTransaction()
-
             'Ajoute la qt d'étiquettes à imprimer
+            ' Queued before the commit, so a failed queue rolls the voucher back with it.
             slEtiq.Utils.AddEtiqColisToPrint(gIdDepot, lstEtiqColisToPrint)
+
+            gTxMgr.CommitTransaction()
 
             Return numBonRouleau
         Catch ex As Exception

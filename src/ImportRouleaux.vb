@@ -222,7 +222,9 @@ PVOK:
                             'creation rouleau
                             Dim nomRoul As String = String.Format("{0} {1}_{2}", nomMod, suffixeCouleur, fields(colDef.metre).Trim)
                             Dim metreRoul = CType(fields(colDef.metre).Trim, Decimal)
-                            Dim roul = (From x In dc.Colis Where x.nom.ToLower = nomRoul.ToLower).FirstOrDefault
+                            ' Colours with no suffix, or the same one, share a roll name: the roll must also hold
+                            ' this row's article.
+                            Dim roul = (From x In dc.Colis Where x.nom.ToLower = nomRoul.ToLower And x.ColisDetails.Any(Function(d) d.idArt = idArt)).FirstOrDefault
                             If roul Is Nothing Then
                                 extModeltfier.AddLine(String.Format("Ligne {0}: creation du rouleau {1}", nLine, nomRoul), frmExtendedMessage.MessageLevel.Warning)
                                 Dim newIdC As Long?
@@ -250,9 +252,9 @@ PVOK:
                             If ligneMP.ContainsKey(artMP.id) Then
                                 ligneMP(artMP.id).qtt += qttMP
                             Else
-                                ' The raw-material line carries the roll's unit price and sale
-                                ' price, not the raw-material article's own price.
-                                ligneMP(artMP.id) = New DeliveryNoteLines.ligneBon With {.idArt = artMP.id, .qtt = qttMP, .pa = pa, .pv = prix}
+                                ' The raw-material line carries the raw material's own last purchase
+                                ' price, since qttMP already counts its usage, and the roll's sale price.
+                                ligneMP(artMP.id) = New DeliveryNoteLines.ligneBon With {.idArt = artMP.id, .qtt = qttMP, .pa = artMP.dernierPA, .pv = prix}
                             End If
 
 ImportRouleauxContinue:
@@ -308,7 +310,7 @@ ImportRouleauxContinue:
             For Each y In lignesArt
                 bonE.LigneLivrs.Add(New EextObberex.LigneLivr With {.idArt = y.idArt, .quantite = y.qtt, .prixAchat = y.pa, .prixVente = y.pv, .prixAchatExpediteur = y.pa})
                 totQttBE += y.qtt
-                totPVBE += y.pv
+                totPVBE += y.pv * y.qtt
             Next
             Using dc As New dcObberexDataContext(gDBConfigMgr.cxString)
                 dc.LivraisonRetours.InsertOnSubmit(bonE)
@@ -342,11 +344,11 @@ ImportRouleauxContinue:
                 dc.SubmitChanges()
 
             End Using
-            gTxMgr.CommitTransaction()
 
-            ' Labels are queued only after the commit, so a rollback queues none. Each package
-            ' gets one label per roll.
+            ' Labels are queued before the commit, so a rollback queues none and a failed queue is
+            ' not reported after the voucher was committed. Each package gets one label per roll.
             Syvoza.slEtiq.Utils.AddEtiqColisToPrint(gIdDepot, selColisDetail)
+            gTxMgr.CommitTransaction()
             Return numBonE
         Catch ex As Exception
             gTxMgr.RollbackTransaction()

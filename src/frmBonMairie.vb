@@ -84,9 +84,9 @@ Public Class frmBonMairie
 
     Private Sub frmBonMairie_KeyPress(sender As Object, e As KeyPressEventArgs) Handles MyBase.KeyPress
         If e.KeyChar = vbCr Then
-            ' Enter moves to the next field like Tab, but only for controls whose TabIndex falls
-            ' in this range.
-            If ActiveControl.TabIndex >= Me.tbNumBon.TabIndex AndAlso ActiveControl.TabIndex <= Me.tbTelClient.TabIndex Then
+            ' Enter moves to the next field like Tab, but only from the input fields (named "tb"),
+            ' whose TabIndex counts inside their group box.
+            If ActiveControl.Name.StartsWith("tb") Then
                 SendKeys.Send(vbTab)
                 e.Handled = True
             End If

@@ -108,12 +108,14 @@ Friend Class frmSortieMatierePremiere
                         idcoul = CInt(f.ResultValue)
                         lblColor.Text = f.Result
                     Else
-                        ' Cancelling the colour picker leaves idArt at -1, so validation stays
-                        ' blocked.
+                        ' Cancelling the colour picker leaves idArt as it was: -1 after a change of
+                        ' model, so validation stays blocked.
                         Return
                     End If
                 End Using
             End If
+            ' The article chosen before is undone by a new colour until that colour passes the checks below.
+            _ligne.idArt = -1
 
             Dim ltnArt = (From a In db.Articles Where a.idCoul = idcoul And a.idMod = idMod).ToList()
             If (ltnArt.Count = 0) Then
@@ -126,9 +128,9 @@ Friend Class frmSortieMatierePremiere
                 Return
             End If
 
-            ' First throws if the article has no stock row in the depot.
+            ' An article with no stock row in the depot has no stock there.
             Dim qttStock As Decimal = (From s In db.StockMags _
-                                 Where s.idArt = ltnArt(0).id And s.idMag = defs.gIdDepot).First.quantite
+                                 Where s.idArt = ltnArt(0).id And s.idMag = defs.gIdDepot Select s.quantite).FirstOrDefault
             If qttStock < _qttMatPrem Then
                 SyvozaMessage.Show(String.Format("La quantité de matière première en stock ({0}) est insuffisante", qttStock), "Erreur de stock")
                 Return

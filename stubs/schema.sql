@@ -37,7 +37,7 @@ CREATE TABLE dbo."Colis" (
   "id" bigint PRIMARY KEY, "nom" varchar(100) NOT NULL, "codeB_EAN" varchar(13) NOT NULL, "pv" numeric NOT NULL,
   "grille" varchar(50), "colisage" varchar(50), "qtt" int NOT NULL DEFAULT 0);
 CREATE TABLE dbo."ColisDetail" ("id" serial PRIMARY KEY, "idColis" bigint NOT NULL, "idArt" bigint NOT NULL, "qtt" numeric NOT NULL);
-CREATE TABLE dbo."LigneLivrColis" ("idLivr" int, "idColis" bigint, "quantite" int NOT NULL, PRIMARY KEY ("idLivr", "idColis"));
+CREATE TABLE dbo."LigneLivrColis" ("id" serial PRIMARY KEY, "idLivr" int NOT NULL, "idColis" bigint NOT NULL, "quantite" int NOT NULL);
 CREATE TABLE dbo."AvAc" (
   "id" serial PRIMARY KEY, "idMag" int NOT NULL, "montant" numeric NOT NULL, "client" varchar(50) NOT NULL,
   "dateAvAc" timestamp NOT NULL, "idTicket" int NOT NULL, "idArt" bigint NOT NULL, "obs" text);

@@ -102,4 +102,33 @@ Public Class CreaStockCBTests
         Assert.Equal(97D, Db.Stock(matiere, gIdDepot))
         Assert.Equal(1, Db.Count("LivraisonRetour", """type"" = 7"))
     End Sub
+
+    <Fact>
+    Public Sub CreaStockCB_ColourWithoutDepotStock_UndoesTheChosenArticle()
+        Donnees(100D)
+        ' FIL also comes in GRIS, stocked in the shop only: the depot has no stock row for it.
+        Db.Article("FIL", "GRIS", 3D, MyPoste.IdMag, 5D)
+        Dim couleur = Function(nom As String) As Action(Of Form)
+                          Return Sub(f)
+                                     Dim cb = Dialogs.Controls(Of ComboBox)(f)(0)
+                                     cb.SelectedIndex = cb.FindStringExact(nom)
+                                     Dialogs.Click(f, "OK")
+                                 End Sub
+                      End Function
+        Dim msg As New List(Of String)
+        ' FIL in ECRU is valid; "Modifier" to GRIS shows the stock message, then Valider is refused.
+        Saisie(Sub(f)
+                   Try
+                       Dialogs.Controls(Of C1.Win.C1List.C1Combo)(f)(0).SelectedIndex = 0
+                       Dialogs.Click(f, "Modifier")
+                   Finally
+                       Dialogs.Click(f, "Valider")
+                       Dialogs.Later(f, Sub() Dialogs.Click(f, "Ne pas utiliser de matière première"))
+                   End Try
+               End Sub, couleur("ECRU"), couleur("GRIS"), Dialogs.Read(msg))
+        Assert.Contains("La quantité de matière première en stock (0) est insuffisante", msg)
+        Assert.Equal(0, Db.Count("LivraisonRetour", """type"" = 4"))
+        Assert.Equal(100D, Db.Stock(matiere, gIdDepot))
+        Assert.Equal(1, Db.Count("LivraisonRetour", """type"" = 7"))
+    End Sub
 End Class

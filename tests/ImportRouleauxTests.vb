@@ -50,13 +50,24 @@ Public Class ImportRouleauxTests
         Assert.Equal(3, CInt(Db.Scalar("SELECT sum(""nombre"") FROM dbo.""EtiqColis""")))
         ' Entry voucher (type 6) of the roll articles, exit voucher (type 4) of 2x10x1.5 + 1x50x1 of raw material.
         Assert.Equal("20:5.00 50:3.34", CStr(Db.Scalar("SELECT string_agg(l.""quantite"" || ':' || round(l.""prixAchat"", 2), ' ' ORDER BY l.""quantite"") FROM dbo.""LigneLivr"" l JOIN dbo.""LivraisonRetour"" b ON b.""id"" = l.""idLivr"" WHERE b.""type"" = 6")))
-        Assert.Equal(80D, CDec(Db.Scalar("SELECT l.""quantite"" FROM dbo.""LigneLivr"" l JOIN dbo.""LivraisonRetour"" b ON b.""id"" = l.""idLivr"" WHERE b.""type"" = 4 AND l.""idArt"" = @p0", matiere)))
+        ' The raw material is valued at its own last purchase price.
+        Assert.Equal("80.00:3.333", CStr(Db.Scalar("SELECT round(l.""quantite"", 2) || ':' || round(l.""prixAchat"", 3) FROM dbo.""LigneLivr"" l JOIN dbo.""LivraisonRetour"" b ON b.""id"" = l.""idLivr"" WHERE b.""type"" = 4 AND l.""idArt"" = @p0", matiere)))
         Assert.Equal(2, Db.Count("LigneLivrColis"))
         Assert.Equal(20D, Db.Stock(art1, defs.gIdDepot))
         Assert.Equal(50D, Db.Stock(art2, defs.gIdDepot))
         Assert.Equal(20D, Db.Stock(matiere, defs.gIdDepot))
         Assert.Equal(-80D, CDec(Db.Scalar("SELECT sum(""quantite"") FROM dbo.""StatAchat"" WHERE ""idArt"" = @p0", matiere)))
         Assert.Equal(2, Db.Count("Operation"))
+    End Sub
+
+    <Fact>
+    Public Sub ImportRouleaux_SameModelAndLengthInTwoColours_MakesARollOfEachColour()
+        Donnees()
+        Dim msg = Import($"FIL;ECRU;ROULEAU A;COTON;ROUGE;;TISSU;VELOURS;1;1;50;{30D}",
+                         $"FIL;ECRU;ROULEAU A;COTON;VERT;;TISSU;VELOURS;1;2;50;{30D}")
+        Assert.Contains("Import termine", msg)
+        ' Both colours have no suffix, so both rolls are named ROULEAU A _50: each holds its own colour and stock.
+        Assert.Equal("ROUGE:1 VERT:2", CStr(Db.Scalar("SELECT string_agg(k.""nom"" || ':' || c.""qtt"", ' ' ORDER BY k.""nom"") FROM dbo.""Colis"" c JOIN dbo.""ColisDetail"" d ON d.""idColis"" = c.""id"" JOIN dbo.""Article"" a ON a.""id"" = d.""idArt"" JOIN dbo.""couleur"" k ON k.""id"" = a.""idCoul""")))
     End Sub
 
     <Fact>

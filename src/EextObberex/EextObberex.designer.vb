@@ -2780,6 +2780,8 @@ Namespace EextObberex
 		
 		Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
 		
+		Private _id As Integer
+		
 		Private _idLivr As Integer
 		
 		Private _idColis As Long
@@ -2790,7 +2792,22 @@ Namespace EextObberex
 			MyBase.New
 		End Sub
 		
-		<Column(Storage:="_idLivr", DbType:="Int NOT NULL", IsPrimaryKey:=true)>  _
+		<Column(Storage:="_id", AutoSync:=AutoSync.OnInsert, DbType:="Int NOT NULL IDENTITY", IsPrimaryKey:=true, IsDbGenerated:=true)>  _
+		Public Property id() As Integer
+			Get
+				Return Me._id
+			End Get
+			Set
+				If ((Me._id = value)  _
+							= false) Then
+					Me.SendPropertyChanging
+					Me._id = value
+					Me.SendPropertyChanged("id")
+				End If
+			End Set
+		End Property
+		
+		<Column(Storage:="_idLivr", DbType:="Int NOT NULL")>  _
 		Public Property idLivr() As Integer
 			Get
 				Return Me._idLivr
@@ -2805,7 +2822,7 @@ Namespace EextObberex
 			End Set
 		End Property
 		
-		<Column(Storage:="_idColis", DbType:="BigInt NOT NULL", IsPrimaryKey:=true)>  _
+		<Column(Storage:="_idColis", DbType:="BigInt NOT NULL")>  _
 		Public Property idColis() As Long
 			Get
 				Return Me._idColis
