@@ -116,7 +116,8 @@ Public Class CreaStockCBTests
                                  End Sub
                       End Function
         Dim msg As New List(Of String)
-        ' FIL in ECRU is valid; "Modifier" to GRIS shows the stock message, then Valider is refused.
+        ' FIL in ECRU is valid; "Modifier" to GRIS shows the stock message, then Valider is refused. Finally closes
+        ' the dialog even when picking GRIS throws, so the test fails instead of hanging.
         Saisie(Sub(f)
                    Try
                        Dialogs.Controls(Of C1.Win.C1List.C1Combo)(f)(0).SelectedIndex = 0
