@@ -36,7 +36,7 @@ Public Class ImportRouleaux
         If Not (fi Is Nothing) Then
             Dim nLine As Integer = 0
 
-            Dim extModeltfier As New frmExtendedMessage
+            Dim msg As New frmExtendedMessage
             Dim frmStatus As New frmStatus
             Dim pvs As New Dictionary(Of String, Decimal) 'nom modèle/coul / pv 
             Dim ligneCol As New Dictionary(Of Long, DeliveryNoteLines.ligneBonColis)
@@ -54,7 +54,7 @@ Public Class ImportRouleaux
                 Try
                     ' Encoding.Default reads the file in the system ANSI code page.
                     Using sr As IO.StreamReader = My.Computer.FileSystem.OpenTextFileReader(fi, System.Text.Encoding.Default)
-                        extModeltfier.AddLine("Creation des rouleaux", frmExtendedMessage.MessageLevel.Info)
+                        msg.AddLine("Creation des rouleaux", frmExtendedMessage.MessageLevel.Info)
                         frmStatus.Show("Creation des rouleaux")
                         While Not (sr.EndOfStream)
                             nLine += 1
@@ -83,12 +83,12 @@ Public Class ImportRouleaux
                             ' Names are matched case-insensitively throughout.
                             Dim cat = (From x In dc.Categories Where x.nom.ToLower = fields(colDef.categ).Trim.ToLower).FirstOrDefault
                             If cat Is Nothing Then
-                                extModeltfier.AddLine(String.Format("Ligne {0}: catégorie non trouvée {1}", nLine, fields(colDef.categ)), frmExtendedMessage.MessageLevel.Err)
+                                msg.AddLine(String.Format("Ligne {0}: catégorie non trouvée {1}", nLine, fields(colDef.categ)), frmExtendedMessage.MessageLevel.Err)
                                 Continue While
                             End If
                             Dim scat = (From x In dc.SousCategories Where x.idCat = cat.id And x.nom.ToLower = fields(colDef.scat).Trim.ToLower).FirstOrDefault
                             If scat Is Nothing Then
-                                extModeltfier.AddLine(String.Format("Ligne {0}: sous catégorie non trouvée {1}", nLine, fields(colDef.scat)), frmExtendedMessage.MessageLevel.Err)
+                                msg.AddLine(String.Format("Ligne {0}: sous catégorie non trouvée {1}", nLine, fields(colDef.scat)), frmExtendedMessage.MessageLevel.Err)
                                 Continue While
                             End If
                             Dim lstIdCrit As New List(Of Integer)
@@ -98,7 +98,7 @@ Public Class ImportRouleaux
                                 critNom = critNom.Trim
                                 Dim crit = (From x In dc.Criteres Where x.nom.ToLower = critNom.ToLower).FirstOrDefault
                                 If crit Is Nothing Then
-                                    extModeltfier.AddLine(String.Format("Ligne {0}: critère non trouvé {1}", nLine, critNom), frmExtendedMessage.MessageLevel.Err)
+                                    msg.AddLine(String.Format("Ligne {0}: critère non trouvé {1}", nLine, critNom), frmExtendedMessage.MessageLevel.Err)
                                     ' Jumps to the end of the loop body, skipping the rest of this
                                     ' row.
                                     GoTo ImportRouleauxContinue
@@ -114,12 +114,12 @@ Public Class ImportRouleaux
                             Dim refMP As String = fields(colDef.matiere).Trim.ToLower
                             Dim MP = (From x In lsModelCrMP Where x.nom.ToLower = refMP).FirstOrDefault
                             If MP Is Nothing Then
-                                extModeltfier.AddLine(String.Format("Ligne {0}: matière premiere non trouvée {1}", nLine, refMP), frmExtendedMessage.MessageLevel.Err)
+                                msg.AddLine(String.Format("Ligne {0}: matière premiere non trouvée {1}", nLine, refMP), frmExtendedMessage.MessageLevel.Err)
                                 GoTo ImportRouleauxContinue
                             End If
                             Dim coulMP = (From x In dc.couleurs Where x.nom.ToLower = fields(colDef.coulMP).Trim.ToLower).FirstOrDefault
                             If coulMP Is Nothing Then
-                                extModeltfier.AddLine(String.Format("Ligne {0}: couleur de matière première non trouvée {1}", nLine, fields(colDef.coulMP)), frmExtendedMessage.MessageLevel.Err)
+                                msg.AddLine(String.Format("Ligne {0}: couleur de matière première non trouvée {1}", nLine, fields(colDef.coulMP)), frmExtendedMessage.MessageLevel.Err)
                                 GoTo ImportRouleauxContinue
                             End If
                             Dim idCoul As Integer = 0
@@ -133,7 +133,7 @@ Public Class ImportRouleaux
                                 ' in the database.
                                 dc.AddCoul(idGam, nomCouleur, newId)
                                 idCoul = newId.Value
-                                extModeltfier.AddLine(String.Format("Ligne {0}: nouvelle couleur {1}", nLine, nomCouleur), frmExtendedMessage.MessageLevel.Warning)
+                                msg.AddLine(String.Format("Ligne {0}: nouvelle couleur {1}", nLine, nomCouleur), frmExtendedMessage.MessageLevel.Warning)
                             Else
                                 idCoul = coul.id
                             End If
@@ -141,7 +141,7 @@ Public Class ImportRouleaux
                             'cherche l'article pour recuperer le prix d'achat
                             Dim artMP = (From x In dc.Articles Where x.idMod = MP.id And x.idCoul = coulMP.id).FirstOrDefault
                             If artMP Is Nothing Then
-                                extModeltfier.AddLine(String.Format("Ligne {0}: Aucun article de couleur {1} trouvé pour la matière premiere {2}", nLine, fields(colDef.coulMP), refMP), frmExtendedMessage.MessageLevel.Err)
+                                msg.AddLine(String.Format("Ligne {0}: Aucun article de couleur {1} trouvé pour la matière premiere {2}", nLine, fields(colDef.coulMP), refMP), frmExtendedMessage.MessageLevel.Err)
                                 Continue While
                             End If
 
@@ -155,7 +155,7 @@ Public Class ImportRouleaux
                                 If (pvs(modCoul) = prix) Then
                                     GoTo PVOK
                                 Else
-                                    extModeltfier.AddLine(String.Format("Ligne {0}: Le prix de vente ne correspond pas au prix de vente d'une autre ligne pour le modèle {1}, couleur {2}", nLine, nomMod, nomCouleur), frmExtendedMessage.MessageLevel.Err)
+                                    msg.AddLine(String.Format("Ligne {0}: Le prix de vente ne correspond pas au prix de vente d'une autre ligne pour le modèle {1}, couleur {2}", nLine, nomMod, nomCouleur), frmExtendedMessage.MessageLevel.Err)
                                     Continue While
                                 End If
                             Else
@@ -171,7 +171,7 @@ PVOK:
                             Dim md = (From x In dc.Models Where x.nom.ToLower = nomMod.ToLower).FirstOrDefault
                             If md Is Nothing Then
                                 'creation du model
-                                extModeltfier.AddLine(String.Format("Ligne {0}: creation du modèle {1}", nLine, nomMod), frmExtendedMessage.MessageLevel.Warning)
+                                msg.AddLine(String.Format("Ligne {0}: creation du modèle {1}", nLine, nomMod), frmExtendedMessage.MessageLevel.Warning)
                                 ' The new model takes the raw material's supplier. Its reference
                                 ' is the lowercased raw-material name.
                                 md = New Model With {
@@ -198,7 +198,7 @@ PVOK:
                                 ' An existing model must have the same supplier as its raw
                                 ' material.
                                 If md.idFourn <> MP.idFourn Then
-                                    extModeltfier.AddLine(String.Format("Ligne {0}: Le fournisseur de la matière première et du modèle ne correspondent pas", nLine), frmExtendedMessage.MessageLevel.Err)
+                                    msg.AddLine(String.Format("Ligne {0}: Le fournisseur de la matière première et du modèle ne correspondent pas", nLine), frmExtendedMessage.MessageLevel.Err)
                                     Continue While
                                 End If
 
@@ -208,7 +208,7 @@ PVOK:
                             Dim art = (From x In dc.Articles Where x.idMod = md.id And x.idCoul = idCoul And x.idTail = idTail).FirstOrDefault
                             Dim idArt As Long
                             If art Is Nothing Then
-                                extModeltfier.AddLine(String.Format("Ligne {0}: creation de l'article pour le modèle {1}, couleur {2}", nLine, nomMod, nomCouleur), frmExtendedMessage.MessageLevel.Warning)
+                                msg.AddLine(String.Format("Ligne {0}: creation de l'article pour le modèle {1}, couleur {2}", nLine, nomMod, nomCouleur), frmExtendedMessage.MessageLevel.Warning)
                                 Dim newIdA As Long?
                                 dc.AddArticle(0, md.id, idCoul, idTail, Nothing, pa, prix, prix, "NOUVEAU", -1, newIdA)
                                 idArt = newIdA.Value
@@ -226,7 +226,7 @@ PVOK:
                             ' this row's article.
                             Dim roul = (From x In dc.Colis Where x.nom.ToLower = nomRoul.ToLower And x.ColisDetails.Any(Function(d) d.idArt = idArt)).FirstOrDefault
                             If roul Is Nothing Then
-                                extModeltfier.AddLine(String.Format("Ligne {0}: creation du rouleau {1}", nLine, nomRoul), frmExtendedMessage.MessageLevel.Warning)
+                                msg.AddLine(String.Format("Ligne {0}: creation du rouleau {1}", nLine, nomRoul), frmExtendedMessage.MessageLevel.Warning)
                                 Dim newIdC As Long?
                                 ' CreateArticleBidon supplies the id that becomes the package id,
                                 ' and the package EAN is built from it.
@@ -261,20 +261,20 @@ ImportRouleauxContinue:
                         End While
                     End Using
                 Catch ex As Exception
-                    extModeltfier.AddLine(String.Format("Line {0} - Erreur irrécupérable de preparation {1}", nLine, ex.Message), frmExtendedMessage.MessageLevel.Err)
-                    extModeltfier.Add(ex.ToString, frmExtendedMessage.MessageLevel.Warning)
+                    msg.AddLine(String.Format("Line {0} - Erreur irrécupérable de preparation {1}", nLine, ex.Message), frmExtendedMessage.MessageLevel.Err)
+                    msg.Add(ex.ToString, frmExtendedMessage.MessageLevel.Warning)
                 End Try
 
                 ' Vouchers are created only when the analysis logged nothing fatal.
-                If extModeltfier.HasFatal Then
+                If msg.HasFatal Then
                     frmStatus.Hide()
-                    extModeltfier.ShowDialog("Import rouleaux", "Des erreurs se sont produites durant l'analyse. Les bons n'ont PAS été crées")
+                    msg.ShowDialog("Import rouleaux", "Des erreurs se sont produites durant l'analyse. Les bons n'ont PAS été crées")
                     Exit Sub
                 End If
 
                 'creation des bons
                 Dim numStockRouleau As String
-                extModeltfier.AddLine("Creation des bons", frmExtendedMessage.MessageLevel.Info)
+                msg.AddLine("Creation des bons", frmExtendedMessage.MessageLevel.Info)
                 frmStatus.Show("Creation des bons")
                 Try
                     ' The entry voucher and the withdrawal run in separate transactions. If the
@@ -286,12 +286,12 @@ ImportRouleauxContinue:
                     If cBaseEntrepotMgr.IsInUse Then
                         gEntrepotMgr.ProcessEntrepotUpdate()
                     End If
-                    extModeltfier.ShowDialog("Import rouleaux", "Import termine")
+                    msg.ShowDialog("Import rouleaux", "Import termine")
                 Catch ex As Exception
-                    extModeltfier.AddLine(String.Format("Erreur de Creation des bons {0}", ex.Message), frmExtendedMessage.MessageLevel.Err)
-                    extModeltfier.Add(ex.ToString, frmExtendedMessage.MessageLevel.Warning)
+                    msg.AddLine(String.Format("Erreur de Creation des bons {0}", ex.Message), frmExtendedMessage.MessageLevel.Err)
+                    msg.Add(ex.ToString, frmExtendedMessage.MessageLevel.Warning)
                     frmStatus.Hide()
-                    extModeltfier.ShowDialog("Import rouleaux", "Des erreurs se sont produites durant la creation des bons.")
+                    msg.ShowDialog("Import rouleaux", "Des erreurs se sont produites durant la creation des bons.")
                 End Try
 
             End Using
@@ -330,7 +330,7 @@ ImportRouleauxContinue:
 
             Utils.LogOperation(gIdDepot, String.Format("Création du bon de creation de stock rouleaux N°{0}", numBonE), totPVBE, totQttBE, TypeOperation.Entree, bonE.id, True, True)
             'creation des etiq des colis
-            Dim selColisDetail As New Dictionary(Of Long, Integer)
+            Dim lstEtiqColisToPrint As New Dictionary(Of Long, Integer)
             Using dc As New dcObberexDataContext(gDBConfigMgr.cxString)
                 For Each y In lignesColis
                     dc.LigneLivrColis.InsertOnSubmit(New LigneLivrColi With {.idLivr = bonE.id, .idColis = y.idArtColis, .quantite = y.qtt})
@@ -339,7 +339,7 @@ ImportRouleauxContinue:
                     colis.qtt += y.qtt
                     ' Keys are unique here because the lines come from a dictionary keyed by
                     ' package id.
-                    selColisDetail.Add(y.idArtColis, y.qtt)
+                    lstEtiqColisToPrint.Add(y.idArtColis, y.qtt)
                 Next
                 dc.SubmitChanges()
 
@@ -347,7 +347,7 @@ ImportRouleauxContinue:
 
             ' Labels are queued before the commit, so a rollback queues none and a failed queue is
             ' not reported after the voucher was committed. Each package gets one label per roll.
-            Syvoza.slEtiq.Utils.AddEtiqColisToPrint(gIdDepot, selColisDetail)
+            Syvoza.slEtiq.Utils.AddEtiqColisToPrint(gIdDepot, lstEtiqColisToPrint)
             gTxMgr.CommitTransaction()
             Return numBonE
         Catch ex As Exception
