@@ -303,7 +303,7 @@ ImportRouleauxContinue:
             gTxMgr.StartTransaction()
 
             'creation du bon d'entree de stock de colis
-            Dim numBonE As String = CStr(Utils.CalculateNumBon(TypeNumerotationBon.tnBLServeur, gIdDepot))
+            Dim numBonE As String = Utils.CalculateNumBon(TypeNumerotationBon.tnBLServeur, gIdDepot)
             Dim bonE As New EextObberex.LivraisonRetour With {.type = TypeBon.stockRouleaux, .idMag = gIdDepot, .idFourn = gIdDepot, .numero = numBonE, .dateLivr = Now.Date, .remise = 0, .pointe = 1, .comRetro = 1, .totAtypique = 0, .obs = ""}
             Dim totQttBE As Decimal = 0
             Dim totPVBE As Decimal = 0
@@ -361,7 +361,7 @@ ImportRouleauxContinue:
             gTxMgr.StartTransaction()
 
             'creation du bon de sortie de stock de MP
-            Dim numBonS As String = CStr(Utils.CalculateNumBon(TypeNumerotationBon.tnBLServeur, gIdDepot))
+            Dim numBonS As String = Utils.CalculateNumBon(TypeNumerotationBon.tnBLServeur, gIdDepot)
             ' The withdrawal notes the entry voucher number to link the two.
             Dim bonS As New EextObberex.LivraisonRetour With {.type = TypeBon.slBonSortieStock, .idMag = gIdDepot, .idFourn = gIdDepot, .numero = numBonS, .dateLivr = Now.Date, .obs = String.Format("Correspond au bon de création de stock rouleaux N° {0}", numBonRef), .remise = 0, .pointe = 1, .comRetro = 1, .totAtypique = 0}
             Dim totQttBS As Decimal = 0

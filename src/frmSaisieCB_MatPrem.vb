@@ -81,7 +81,7 @@ Public Class frmSaisieCB_MatPrem
                 LR.dateLivr = Now.Date
                 LR.obs = String.Format("Correspond au bon de création de stock N° {0}", Me.NumBon)
                 LR.remise = Decimal.Zero
-                LR.pointe = CByte(1)
+                LR.pointe = 1
                 LR.comRetro = Decimal.One
                 LR.totAtypique = Decimal.Zero
 
@@ -121,7 +121,7 @@ Public Class frmSaisieCB_MatPrem
                                    String.Format("Création du bon de sortie de stock MP N°{0} - correspondant à l'entrée de stock {1}", _
                                                                                 numBonSortieMP, _
                                                                                  Me.NumBon), _
-                                         Convert.ToDouble(mpData.qtt * mpData.pa), mpData.qtt, _
+                                         mpData.qtt * mpData.pa, mpData.qtt, _
                                          slBase.TypeOperation.bons, _
                                          LR.id, _
                                          True, _
