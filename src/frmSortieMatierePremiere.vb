@@ -47,17 +47,17 @@ Friend Class frmSortieMatierePremiere
             '' Il en faut 1 et 1 seul donc "First" ne devrait pas poser de problèmes....
             Dim idCrit = (From c In db.Criteres Where c.nom = "MATIERE PREMIERE" Select c.id).First
 
-            Dim tlnMod = (From mc In db.Mod_Crits Where mc.idCrit = idCrit _
+            Dim lstMod = (From mc In db.Mod_Crits Where mc.idCrit = idCrit _
                           Select nom = mc.Model.nom, id = mc.Model.id)
 
-            If (tlnMod.Count = 0) Then
+            If (lstMod.Count = 0) Then
                 SyvozaMessage.Show("Impossible de trouver des modèles ayant le critère 'MATIERE PREMIERE'", "Erreur")
                 Return
             End If
 
             cbModelesMatierePremiere.DisplayMember = "nom"
             cbModelesMatierePremiere.ValueMember = "id"
-            cbModelesMatierePremiere.DataSource = tlnMod
+            cbModelesMatierePremiere.DataSource = lstMod
 
             cbModelesMatierePremiere.ExtendRightColumn = True
             For i = 0 To cbModelesMatierePremiere.Columns.Count - 1
@@ -95,16 +95,16 @@ Friend Class frmSortieMatierePremiere
 
         Using db As New dcObberexDataContext(Syvoza.slConnect.defs.gDBConfigMgr.cxString)
 
-            Dim ltnCoul = (From c In db.CouleursModeles Where c.idMod = idMod _
+            Dim lstCoul = (From c In db.CouleursModeles Where c.idMod = idMod _
                                   Select New ListItem(c.couleur, c.idCoul)).ToList()
 
             ' A single colour is taken at once; none or several colours go to the picker.
-            If (ltnCoul.Count = 1) Then
-                idcoul = ltnCoul(0).ID
-                lblColor.Text = ltnCoul(0).Value
+            If (lstCoul.Count = 1) Then
+                idcoul = lstCoul(0).ID
+                lblColor.Text = lstCoul(0).Value
             Else
                 Using f As New frmCombo
-                    If f.ShowDialog("Couleur de matière première", ltnCoul) = System.Windows.Forms.DialogResult.OK Then
+                    If f.ShowDialog("Couleur de matière première", lstCoul) = System.Windows.Forms.DialogResult.OK Then
                         idcoul = CInt(f.ResultValue)
                         lblColor.Text = f.Result
                     Else
@@ -117,30 +117,30 @@ Friend Class frmSortieMatierePremiere
             ' The article chosen before is undone by a new colour until that colour passes the checks below.
             _ligne.idArt = -1
 
-            Dim ltnArt = (From a In db.Articles Where a.idCoul = idcoul And a.idMod = idMod).ToList()
-            If (ltnArt.Count = 0) Then
+            Dim lstArt = (From a In db.Articles Where a.idCoul = idcoul And a.idMod = idMod).ToList()
+            If (lstArt.Count = 0) Then
                 SyvozaMessage.Show("Il n'existe pas d'articles de ce modèle avec la couleur sélectionnée", "Choisissez une autre couleur", "Erreur de sélection")
                 Return
             End If
             ' Exactly one article must match model and colour; several mean the model has sizes.
-            If (ltnArt.Count > 1) Then
+            If (lstArt.Count > 1) Then
                 SyvozaMessage.Show("Modèle de matière première invalide.", "Il contient des articles avec plusieurs tailles", "Erreur de données")
                 Return
             End If
 
             ' An article with no stock row in the depot has no stock there.
             Dim qttStock As Decimal = (From s In db.StockMags _
-                                 Where s.idArt = ltnArt(0).id And s.idMag = defs.gIdDepot Select s.quantite).FirstOrDefault
+                                 Where s.idArt = lstArt(0).id And s.idMag = defs.gIdDepot Select s.quantite).FirstOrDefault
             If qttStock < _qttMatPrem Then
                 SyvozaMessage.Show(String.Format("La quantité de matière première en stock ({0}) est insuffisante", qttStock), "Erreur de stock")
                 Return
             End If
 
-            _ligne.idArt = ltnArt(0).id
+            _ligne.idArt = lstArt(0).id
             ' The price of sale is also set to the last purchase price, so the exit is valued at
             ' cost.
-            _ligne.pa = ltnArt(0).dernierPA
-            _ligne.pv = ltnArt(0).dernierPA
+            _ligne.pa = lstArt(0).dernierPA
+            _ligne.pv = lstArt(0).dernierPA
         End Using
     End Sub
     Private Sub CbModelesMatierePremiere_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbModelesMatierePremiere.SelectedValueChanged
